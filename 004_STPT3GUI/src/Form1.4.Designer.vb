@@ -1,0 +1,54 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LabelAbsoluteLineNumbers As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxAbsoluteLineNumbers As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBoxAbsoluteLineNumbers As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxEndFlagMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxEndFlagRegex As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBoxEndFlag As System.Windows.Forms.TextBox
+    Friend WithEvents OutputStructure As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageParsingParameters As System.Windows.Forms.TabPage
+    Friend WithEvents ListBoxMode As System.Windows.Forms.ListBox
+    Friend WithEvents LabelMode As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxFlags As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBoxStartFlagRegex As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxStartFlagMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBoxStartFlag As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxTextFlagRegex As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxTextFlagMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBoxTextFlag As System.Windows.Forms.TextBox
+    Friend WithEvents TabPageFileViewer As System.Windows.Forms.TabPage
+    Friend WithEvents ComboBoxProfile As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelProfileScroll As System.Windows.Forms.Label
+    Friend WithEvents TabPageParsedOutput As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageExecutionControl As System.Windows.Forms.TabPage
+    Friend WithEvents LabelTextFlag As System.Windows.Forms.Label
+    Friend WithEvents LabelStartFlag As System.Windows.Forms.Label
+    Friend WithEvents LabelEndFlag As System.Windows.Forms.Label
+    Friend WithEvents LabelEndFlagOccurrence As System.Windows.Forms.Label
+    Friend WithEvents LabelStartFlagOccurrence As System.Windows.Forms.Label
+    Friend WithEvents LabelTextFlagOccurrence As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEndFlagOccurrence As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxStartFlagOccurrence As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxTextFlagOccurrence As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBoxDelimiters As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonWordDelimiter As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxSpaceDelimited As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxSemicolonDelimited As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxCommaDelimited As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxTabDelimited As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxKeepConsecutiveDelimiters As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxAdditionalParameters As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelEndOfData As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEndOfData As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxLookNextLine As System.Windows.Forms.CheckBox
+    Friend WithEvents LabelGetNDataPoints As System.Windows.Forms.Label
+    Friend WithEvents LabelReplaceEmptyvaluesWithtext As System.Windows.Forms.Label
+    Friend WithEvents TextBoxReplaceEmptyvaluesWithtext As System.Windows.Forms.TextBox
+    Friend WithEvents LabelRelativeLines As System.Windows.Forms.Label
+    Friend WithEvents TextBoxRelativeLines As System.Windows.Forms.TextBox
+    Friend WithEvents LabelGetNLines As System.Windows.Forms.Label
+    Friend WithEvents TextBoxGetNLines As System.Windows.Forms.TextBox
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+End Class

@@ -1,0 +1,49 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CheckBoxEndOfDataMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents LabelSkipWords As System.Windows.Forms.Label
+    Friend WithEvents TextBoxSkipWords As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBoxOutputToTextFileName As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBoxParseToFileTableDelimiter As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxParseToFileName As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelTextParseToFileDelimiterOther As System.Windows.Forms.Label
+    Friend WithEvents RadioButtonParseToFileDelimiterOther As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButtonParseToFileDelimiterComma As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonParseToFileDelimiterSemicolon As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonParseToFileDelimiterSpace As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonParseToFileDelimiterTab As System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonClearParseToFileName As System.Windows.Forms.Button
+    Friend WithEvents ButtonSelectParseToFileName As System.Windows.Forms.Button
+    Friend WithEvents LabelParseToFileName As System.Windows.Forms.Label
+    Friend WithEvents TextBoxParseToFileName As System.Windows.Forms.TextBox
+    Friend WithEvents LabelParseToFileDelimiterText As System.Windows.Forms.Label
+    Friend WithEvents TextBoxParseToFileTableDelimiterText As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxParseToFile As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripButtonFind As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonGoto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents PrintPreviewControl2 As System.Windows.Forms.PrintPreviewControl
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents GroupBoxScheduleRepeat As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonDaily As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonHourly As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonMonthly As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonWeekly As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonScheduleNoEnd As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBoxRangeofRecurrence As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelScheduleEndAfter As System.Windows.Forms.Label
+    Friend WithEvents TextBoxScheduleEndAfter As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButtonScheduleEndAfter As System.Windows.Forms.RadioButton
+    Friend WithEvents CheckBoxRecurrenceOnOff As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxColumnLabels As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBoxColumnLabelsON As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxColumnLabelRepeat As System.Windows.Forms.CheckBox
+    Friend WithEvents LabelColumnLabelsResetValue As System.Windows.Forms.Label
+    Friend WithEvents TextBoxColumnLabelsResetValue As System.Windows.Forms.TextBox
+    Friend WithEvents LabelColumnLabelsInitialValue As System.Windows.Forms.Label
+    Friend WithEvents TextBoxColumnLabelsInitialValue As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxColumnLabelsReset As System.Windows.Forms.CheckBox
+End Class
