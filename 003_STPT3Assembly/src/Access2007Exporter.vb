@@ -91,13 +91,13 @@ Public Class Access2007Exporter
             ' Clearing runs after the columns exist and before any insert, so only the new rows
             ' remain.
             If _DeletePreviousRecords Then If Not DeleteAllRecords(_FileName, _TableName) Then Return False
-            ExportData(data)
+            If Not ExportData(data) Then Return False
         ElseIf (depth = 2) Then
             _MaxColumns = GetMaxColumnsText(data)
             CreateLabels()
             CreateColumns(_FileName, _TableName)
             If _DeletePreviousRecords Then If Not DeleteAllRecords(_FileName, _TableName) Then Return False
-            ExportText(data)
+            If Not ExportText(data) Then Return False
         Else
             Return False
         End If

@@ -117,12 +117,12 @@ Public Class AccessExporter
             ' _MaxColumns has to be set before CreateLabels, which reads it to decide how many
             ' Field columns to create.
             CreateLabels()
-            ExportData(Data)
+            If Not ExportData(Data) Then Return False
         ElseIf DataType = 2 Then
             ''' This is a simple table dataset
             _MaxColumns = GetMaxColumnsText(Data)
             CreateLabels()
-            ExportText(Data)
+            If Not ExportText(Data) Then Return False
         Else
             Return False
         End If

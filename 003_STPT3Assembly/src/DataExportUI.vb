@@ -167,7 +167,7 @@ Public Class DataExportUI
 
     Private Sub thGetSQLServerNames()
         Dim instance As Object = System.Data.Sql.SqlDataSourceEnumerator.Instance
-        _DataSources = instance.GetDataSources
+        _DataSources = DataSources(instance)
 
         Dim dr As DataRow
         Dim ServerName As String = ""
@@ -179,9 +179,20 @@ Public Class DataExportUI
         RaiseEvent SerachFinished(_DataSources.Copy)
     End Sub
 
+    ''' <summary>
+    ''' Mono has no SQL Server enumerator: there the list is empty and the server is typed in.
+    ''' </summary>
+    Private Shared Function DataSources(ByVal instance As Object) As DataTable
+        Try
+            Return instance.GetDataSources
+        Catch ex As NotImplementedException
+            Return New DataTable
+        End Try
+    End Function
+
     Public Function GetSQLServerNames() As DataTable
         Dim instance As Object = System.Data.Sql.SqlDataSourceEnumerator.Instance
-        _DataSources = instance.GetDataSources
+        _DataSources = DataSources(instance)
 
         Dim dr As DataRow
         Dim ServerName As String = ""

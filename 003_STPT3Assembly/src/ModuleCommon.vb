@@ -29,9 +29,9 @@ Public Module ModuleCommon
     Public ErrDesc As String = Nothing
     Public GUIBeingUsed As Boolean = False
     Public DBName As String = Nothing
-    Public PersonalFolder As String = Nothing
-    Public OptionsFile As String = Nothing
+    Public PersonalFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & IO.Path.DirectorySeparatorChar
+    Public OptionsFile As String = PersonalFolder & "STPTOptions.txt"
     Public ParseToFileSourceTextFileName As String = Nothing
-    Public DefaultTempDirectory As String = Nothing
+    Public DefaultTempDirectory As String = IO.Path.GetTempPath()
 
 End Module

@@ -52,7 +52,7 @@ Partial Public Class clsFileReader
                 CheckFieldName(i, j, "AbsoluteLineNumbersOn", "False")
                 k += 1
                 '****** Repair AbsoluteLineNumbers
-                CheckFieldName(i, j, "AbsoluteLineNumbers", Nothing)
+                CheckFieldName(i, j, "AbsoluteLinenumbers", Nothing)
                 k += 1
                 '****** Repair EndFlagMatchCase
                 CheckFieldName(i, j, "EndFlagMatchCase", "False")
@@ -82,7 +82,7 @@ Partial Public Class clsFileReader
                 CheckFieldName(i, j, "GetNLines", Nothing)
                 k += 1
                 '****** Repair LinesRelativeToTextFlag
-                CheckFieldName(i, j, "LinesRelativeToTextFlag", Nothing)
+                CheckFieldName(i, j, "LinesRelativeToTextFlag", 0)
                 k += 1
                 '****** Repair ReplaceEmptyValuesWithText
                 CheckFieldName(i, j, "ReplaceEmptyValuesWithText", Nothing)
@@ -94,7 +94,7 @@ Partial Public Class clsFileReader
                 CheckFieldName(i, j, "LookNextLine", "False")
                 k += 1
                 '****** Repair GetNDataPoints
-                CheckFieldName(i, j, "GetNDataPoints", Nothing)
+                CheckFieldName(i, j, "GetNDataPoints", 0)
                 k += 1
                 '****** Repair WordDelimiter
                 CheckFieldName(i, j, "WordDelimiter", Nothing)
@@ -386,7 +386,7 @@ Partial Public Class clsFileReader
                 'write a blank line
                 RepairEntireDatabaseContentsArray(WriteStartIndex) = ""
                 'intialize StartProfile for the next loop
-                StartProfile = j + 2
+                StartProfile = j + 1
                 ProfileNumber += 1
                 WriteStartIndex += 1
                 ' This reserves one empty slot. The next profile's first field overwrites it.
@@ -427,7 +427,7 @@ Partial Public Class clsFileReader
                 ' The backup is made before the write, so a failed write leaves the original in
                 ' "Copy of <name>". An earlier copy with that name is overwritten. The copy and
                 ' the write both use the class member DatabaseName, not the parameter.
-                FileInfo.CopyTo(DirectoryName & "\Copy of " & FileName, True)
+                FileInfo.CopyTo(IO.Path.Combine(DirectoryName, "Copy of " & FileName), True)
 
                 RepairEntireDatabaseContents = Join(RepairEntireDatabaseContentsArray, vbCrLf)
                 System.IO.File.WriteAllText(Me.DatabaseName, RepairEntireDatabaseContents)

@@ -35,9 +35,6 @@ Partial Public Class clsFileReader
         Dim RecordsPerRecordSet As Integer = 100000
         Dim LineText2 As StringBuilder = New StringBuilder()
 
-        Console.WriteLine(Environment.UserName)
-        Console.ReadLine()
-
         Try
 
             If Not TextFileName = "" Then
@@ -95,7 +92,7 @@ Partial Public Class clsFileReader
                         If Not TableFileNameIncrement = 0 Then
                             ' With TextFileName D\t.txt, start 1 and increment 2, tables 0, 1 and
                             ' 2 go to D\t1.txt, D\t3.txt and D\t5.txt.
-                            TempFileName = FileNameDirPath & "\" & FileNameNoExt & TableFileNameStartFrom + (i * TableFileNameIncrement) & FileNameExt
+                            TempFileName = Path.Combine(FileNameDirPath, FileNameNoExt & TableFileNameStartFrom + (i * TableFileNameIncrement) & FileNameExt)
                             If TFAppend = False Then
                                 TextStream = FSO.CreateTextFile(TempFileName, True, False)
                             Else

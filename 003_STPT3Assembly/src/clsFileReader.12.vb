@@ -151,7 +151,7 @@ Partial Public Class clsFileReader
       Next i
       GC.Collect()
       GC.WaitForPendingFinalizers()
-      System.Runtime.InteropServices.Marshal.FinalReleaseComObject(cellArrayRange)
+      If Marshal.IsComObject(cellArrayRange) Then Marshal.FinalReleaseComObject(cellArrayRange)
       cellArrayRange = Nothing
       WriteToExcel = True
     Catch ex As ErrorChecking.MyException
@@ -164,9 +164,9 @@ Partial Public Class clsFileReader
       ' WorkBookName before Excel is shut down.
       ws.RefreshAll()
       ws.SaveAs(WorkBookName)
-      System.Runtime.InteropServices.Marshal.FinalReleaseComObject(ws.Sheets)
+      If Marshal.IsComObject(ws.Sheets) Then Marshal.FinalReleaseComObject(ws.Sheets)
       ws.Close()
-      System.Runtime.InteropServices.Marshal.FinalReleaseComObject(ws)
+      If Marshal.IsComObject(ws) Then Marshal.FinalReleaseComObject(ws)
       ' The window is looked up by Excel's main window class and this instance's caption, and its
       ' owning process is killed, so the whole Excel process started here ends.
       Dim intHwnd As Integer = FindWindow("XLMAIN", xlApp.Caption)
@@ -270,7 +270,7 @@ Partial Public Class clsFileReader
         Dim X As Integer = 0
         Dim ArrayEnd As Integer
         'initialize storage arrays
-        ArrayEnd = UBound(aryFi)
+        ArrayEnd = UBound(aryFi) + 1
         Array.Resize(DirectoryFileSizes, ArrayEnd)
         Array.Resize(DirectoryFileNames, ArrayEnd)
         Array.Resize(DirectoryFileCreationTimes, ArrayEnd)
@@ -374,11 +374,11 @@ Partial Public Class clsFileReader
           ' has no target folder. The post-parse options are 3 copy, 2 move and 4 delete; any
           ' other value leaves the file in place.
           If PostOptions = 3 Then 'copy processed file
-            fi.CopyTo(pFileDest & "\" & fi.Name, FileOverWrite)
+            fi.CopyTo(Path.Combine(pFileDest, fi.Name), FileOverWrite)
           ElseIf PostOptions = 2 Then 'move processed file
             ' MoveTo has no overwrite flag, so an existing file of the same name throws. The loop
             ' then stops, and files already moved stay moved.
-            fi.MoveTo(pFileDest & "\" & fi.Name)
+            fi.MoveTo(Path.Combine(pFileDest, fi.Name))
           ElseIf PostOptions = 4 Then 'delete processed file
             fi.Delete()
           End If

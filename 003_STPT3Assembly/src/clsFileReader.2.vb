@@ -3,11 +3,8 @@ Imports System.Text.RegularExpressions
 Imports Interop.Scripting.StrongNamed
 
 Partial Public Class clsFileReader
-    Private Const ArrayListInitialCapacity As Integer = 10000
-    Private EOD As String, FN As String, GNL As String, EndFlagLineNumbers As StringBuilder, _
-            TextFlagLineNumbers As StringBuilder
-    Private StartMaxLines As Integer, LinesInFile As Integer(), TotalRunTime As Long, ParseStopwatch As Stopwatch, MW As Boolean, _
-            TempArrayRows As Integer, StartFlagCounterGroup As Integer, EODMC As Boolean
+    Private EOD As String
+    Private StartMaxLines As Integer
 
     Private Function FindStringLocsInFile() As ArrayList
         Dim j, k, FlagCount As Integer, FirstLine, SetStartFlagFalse, GrayLine, _

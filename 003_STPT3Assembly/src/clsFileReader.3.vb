@@ -228,7 +228,7 @@ AfterLabels_S:
                         NewRowLabels += 1
                     Loop
                     If UBound(TempCombined) < SheetCount Then
-                        ReDim Preserve TempCombined2(UBound(TempCombined) + MaxEntries)
+                        ReDim Preserve TempCombined(UBound(TempCombined) + MaxEntries)
                     End If
                     Array.Resize(TempCombined2, NewRowLabels)
                     ' The sheet keeps a copy of the trimmed array. A fresh buffer is then made for

@@ -347,7 +347,7 @@ OUTOFWHILE:
 
                         'build up the StringBuilder object
                         'that contains only the lines to be parsed
-                        LineBuf.AppendLine(Tmp)
+                        LineBuf.Append(Tmp & vbCrLf)
                         ' LinesInFile maps each collected line to its line number in the source
                         ' file. It is only kept when output is not going to a file.
                         If Not (ParseToFile) Then
@@ -375,7 +375,7 @@ OUTOFWHILE:
 
                 End While 'While Continue
 
-                ' After closing, the trailing line break added by AppendLine is cut. If no line
+                ' After closing, the trailing line break after the last line is cut. If no line
                 ' was read, Length - 2 is negative, Remove throws, and the caller sees error 41.
                 m_ts.Close()
                 'remove the last two characters (vbcrlf) from

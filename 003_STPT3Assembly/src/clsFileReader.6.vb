@@ -432,7 +432,7 @@ Partial Public Class clsFileReader
 
                 ' The file is written from this string, not from the array. The array is filled in
                 ' step below so that searches of it find the new profile.
-                EntireDatabaseContents = EntireDatabaseContents & Join(CollectedProfileParameters, vbNewLine) & vbNewLine & Seperator & vbNewLine
+                EntireDatabaseContents = EntireDatabaseContents & Join(CollectedProfileParameters, vbNewLine) & vbNewLine & Seperator & vbNewLine & vbNewLine
                 For i = 0 To UBound(CollectedProfileParameters)
                     EntireDatabaseContentsArray.SetValue(CollectedProfileParameters(i), ProfileArrayPosition + i)
                 Next

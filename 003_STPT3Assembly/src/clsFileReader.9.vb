@@ -504,4 +504,254 @@ Partial Public Class clsFileReader
         End Set
     End Property
 
+    Public Property ParseToFile() As Boolean
+        Get
+            ParseToFile = ParseToF
+        End Get
+        Set(ByVal value As Boolean)
+            ParseToF = value
+        End Set
+    End Property
+
+    Public Property ParseToFileDataDelimiter() As String
+        Get
+            ParseToFileDataDelimiter = ParseToFDD
+        End Get
+        Set(ByVal value As String)
+            ParseToFDD = value
+        End Set
+    End Property
+
+    Public Property ParseToFileFileName() As String
+        Get
+            ParseToFileFileName = ParseToFFN
+        End Get
+        Set(ByVal value As String)
+            ParseToFFN = value
+        End Set
+    End Property
+
+    Public Property ParseToFileTableDelimiter() As Boolean
+        Get
+            ParseToFileTableDelimiter = ParseToFTD
+        End Get
+        Set(ByVal value As Boolean)
+            ParseToFTD = value
+        End Set
+    End Property
+
+    Public Property ParseToFileTableDelimiterText() As String
+        Get
+            ParseToFileTableDelimiterText = ParseToFTDT
+        End Get
+        Set(ByVal value As String)
+            ParseToFTDT = value
+        End Set
+    End Property
+
+    Public Property EndOfDataBlankLine() As Boolean
+        Get
+            EndOfDataBlankLine = EOBL
+        End Get
+        Set(ByVal value As Boolean)
+            EOBL = value
+        End Set
+    End Property
+
+    Public Property SkipWords() As String
+        Get
+            SkipWords = SkWor
+        End Get
+        Set(ByVal value As String)
+            SkWor = value
+        End Set
+    End Property
+
+    Public Property ReOrderRowElements() As String
+        Get
+            ReOrderRowElements = ROE
+        End Get
+        Set(ByVal value As String)
+            ROE = value
+        End Set
+    End Property
+
+    Public Property ScheduleNoEnd() As Boolean
+        Get
+            ScheduleNoEnd = SchedNE
+        End Get
+        Set(ByVal value As Boolean)
+            SchedNE = value
+        End Set
+    End Property
+
+    Public Property ScheduleEndAfter() As Boolean
+        Get
+            ScheduleEndAfter = SchedEA
+        End Get
+        Set(ByVal value As Boolean)
+            SchedEA = value
+        End Set
+    End Property
+
+    Public Property ScheduleEndAfterOcc() As Integer
+        Get
+            ScheduleEndAfterOcc = SchedEAO
+        End Get
+        Set(ByVal value As Integer)
+            SchedEAO = value
+        End Set
+    End Property
+
+    Public Property RecourrenceOnOff() As Boolean
+        Get
+            RecourrenceOnOff = RepeatOnOff
+        End Get
+        Set(ByVal value As Boolean)
+            RepeatOnOff = value
+        End Set
+    End Property
+
+    Public Property RecourrenceHourly() As Boolean
+        Get
+            RecourrenceHourly = RepeatH
+        End Get
+        Set(ByVal value As Boolean)
+            RepeatH = value
+        End Set
+    End Property
+
+    Public Property RecourrenceDaily() As Boolean
+        Get
+            RecourrenceDaily = RepeatD
+        End Get
+        Set(ByVal value As Boolean)
+            RepeatD = value
+        End Set
+    End Property
+
+    Public Property RecourrenceWeekly() As Boolean
+        Get
+            RecourrenceWeekly = RepeatW
+        End Get
+        Set(ByVal value As Boolean)
+            RepeatW = value
+        End Set
+    End Property
+
+    Public Property RecourrenceMonthly() As Boolean
+        Get
+            RecourrenceMonthly = RepeatM
+        End Get
+        Set(ByVal value As Boolean)
+            RepeatM = value
+        End Set
+    End Property
+
+    Public Property ParseAllFilesPostParseOptions() As PostParseOptions
+        Get
+            ParseAllFilesPostParseOptions = PAllFilesPPO
+        End Get
+        Set(ByVal value As PostParseOptions)
+            PAllFilesPPO = value
+        End Set
+    End Property
+
+    Public Property ParseAllFilesRedirFolderName() As String
+        Get
+            ParseAllFilesRedirFolderName = ParseAllFilesRedirFolder
+        End Get
+        Set(ByVal value As String)
+            ParseAllFilesRedirFolder = value
+        End Set
+    End Property
+
+    Public Property ParseAllFilesInDirectoryOverwrite() As Boolean
+        Get
+            ParseAllFilesInDirectoryOverwrite = PAllFilesO
+        End Get
+        Set(ByVal value As Boolean)
+            PAllFilesO = value
+        End Set
+    End Property
+
+    Public Property ServerName() As String
+        Get
+            ServerName = SQLServerName
+        End Get
+        Set(ByVal value As String)
+            SQLServerName = value
+        End Set
+    End Property
+
+    Public Property SchemaName() As String
+        Get
+            SchemaName = SQLSchemaName
+        End Get
+        Set(ByVal value As String)
+            SQLSchemaName = value
+        End Set
+    End Property
+
+    Public Property UserName() As String
+        Get
+            UserName = SQLUserName
+        End Get
+        Set(ByVal value As String)
+            SQLUserName = value
+        End Set
+    End Property
+
+    Public Property Password() As String
+        Get
+            Password = SQLPassword
+        End Get
+        Set(ByVal value As String)
+            SQLPassword = value
+        End Set
+    End Property
+
+    Public Property UseIntegratedAuthentication() As Boolean
+        Get
+            UseIntegratedAuthentication = SQLUseIntegratedAuthentication
+        End Get
+        Set(ByVal value As Boolean)
+            SQLUseIntegratedAuthentication = value
+        End Set
+    End Property
+
+    Public Property CreateTable() As Boolean
+        Get
+            CreateTable = CreateTab
+        End Get
+        Set(ByVal value As Boolean)
+            CreateTab = value
+        End Set
+    End Property
+
+    Public Property MergeTablesInOne() As Boolean
+
+    ''' <summary>
+    ''' Turning the schedule on starts the class timer, whose TimerProc runs the profile at the
+    ''' start times; turning it off stops the timer.
+    ''' </summary>
+    Public Property ScheduleOn() As Boolean
+        Get
+            ScheduleOn = SchedON
+        End Get
+        Set(ByVal value As Boolean)
+            SchedON = value
+            If value Then StartTimer() Else StopTimer()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Milliseconds taken by the last Parse, or by all files of the last folder or batch run.
+    ''' </summary>
+    Public ReadOnly Property Runtime() As Long
+        Get
+            Runtime = TotalRunTime
+        End Get
+    End Property
+
 End Class

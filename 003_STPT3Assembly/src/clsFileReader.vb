@@ -407,21 +407,21 @@ Partial Public Class clsFileReader
     'DirectoryFileList
     '------------------------
 
-    Public ReadOnly DirectoryFileSizes() As Long
+    Public DirectoryFileSizes() As Long
 
-    Public ReadOnly DirectoryFileNames() As String
+    Public DirectoryFileNames() As String
 
-    Public ReadOnly DirectoryFileCreationTimes() As Date
+    Public DirectoryFileCreationTimes() As Date
 
-    Public ReadOnly DirectoryFileExtensions() As String
+    Public DirectoryFileExtensions() As String
 
-    Public ReadOnly DirectoryFileFullNames() As String
+    Public DirectoryFileFullNames() As String
 
-    Public ReadOnly DirectoryFileIsReadOnly() As Boolean
+    Public DirectoryFileIsReadOnly() As Boolean
 
-    Public ReadOnly DirectoryFileLastAccessTimes() As Date
+    Public DirectoryFileLastAccessTimes() As Date
 
-    Public ReadOnly DirectoryFileLastWriteTimes() As Date
+    Public DirectoryFileLastWriteTimes() As Date
 
     '----------------------------------
     ' Single File Parsing Parameters
@@ -955,7 +955,7 @@ Partial Public Class clsFileReader
                             If KeepLine Then
                                 LinesKept += 1
                                 If Not ParseToFile Then
-                                    ParsedText.AppendLine(CurrentText)
+                                    ParsedText.Append(CurrentText & vbCrLf)
                                 Else
                                     ParseFileStream.WriteLine(CurrentText)
                                     ' UBoundR ends as the index of the last line written, or -1 if
@@ -1016,7 +1016,7 @@ Partial Public Class clsFileReader
                                 TableCounter += 1
                             End If
                             If MaxReached Or EndOfDataFound Or EndOfBlock Then
-                                TableCounts.AppendLine(CStr(TableCounter))
+                                TableCounts.Append(CStr(TableCounter) & vbCrLf)
                                 TableCounter = 0
                             End If
                         End If
@@ -1048,7 +1048,7 @@ Partial Public Class clsFileReader
             End If
             If Not ParseToFile Then
                 Array.Resize(LinesInFile, LinesInFileIndex)
-                ' Removes the final line break added by AppendLine. LinesInFile was trimmed to the
+                ' Removes the final line break after the last kept line. LinesInFile was trimmed to the
                 ' kept count just before, so both line up.
                 ParsedText.Remove(ParsedText.Length - 2, 2)
                 ReturnText = ParsedText.ToString()

@@ -1,0 +1,58 @@
+Imports STPT_3_Assembly
+Imports Xunit
+
+Public Class ParsingTests
+
+    ''' <summary>
+    ''' A profile database with one profile, made and loaded back as the program does; the
+    ''' profile reads the two measurement blocks of the sample text.
+    ''' </summary>
+    Friend Shared Function LoadSampleProfile(ByVal Folder As String, ByVal Setup As Action(Of clsFileReader)) As clsFileReader
+        Dim Text As String = WriteLines(Folder, "report.txt",
+            "Report 2024", "Section A", "Temp Press Flow", "1.0 2.0 3.0", "4.0 5.0 6.0", "",
+            "Section B", "Temp Press Flow", "7.0 8.0 9.0", "", "End")
+        Dim Writer As New clsFileReader
+        Writer.NewDataBase(IO.Path.Combine(Folder, "sample.stp"))
+        Writer.FileName = Text
+        Writer.TextFlag = "Section"
+        Writer.LinesRelativeToTextFlag = 2
+        Writer.GetNLines = "-1"
+        Writer.SpaceDelimited = True
+        Setup(Writer)
+        Writer.AddProfile("Sample")
+        Dim Reader As New clsFileReader
+        Reader.OpenDatabase(IO.Path.Combine(Folder, "sample.stp"))
+        Reader.LoadProfile("Sample")
+        Return Reader
+    End Function
+
+    <Fact>
+    Public Sub ParseRefusesWithoutARegistrationKeyAndWritesNothing()
+        Dim Folder As String = NewFolder()
+        Dim Reader As clsFileReader = LoadSampleProfile(Folder, Sub(P) P.TextFileName = IO.Path.Combine(Folder, "out.txt"))
+        Dim Refused As Exception = Assert.Throws(Of Exception)(Function() Reader.Parse())
+        Assert.Equal("Valid registration key required to use STPT", Refused.Message)
+        Assert.False(Reader.checkRegKey())
+        Assert.False(Reader.checkDemoKey())
+        Assert.False(IO.File.Exists(IO.Path.Combine(Folder, "out.txt")))
+        Assert.Null(Reader.Result)
+    End Sub
+
+    <Fact>
+    Public Sub TextModeGivesOneRowPerKeptLine()
+        Dim Reader As clsFileReader = LoadSampleProfile(NewFolder(), Sub(P) P.Mode = clsFileReader.ParseMode.Text)
+        RunAfterLicenceCheck(Reader)
+        Assert.Equal(2, Reader.TableRank)
+        Assert.Equal({({"1.0", "2.0", "3.0"}), ({"4.0", "5.0", "6.0"}), ({"7.0", "8.0", "9.0"})}, Reader.Result)
+        Assert.Equal({4, 5, 9}, Reader.ParsedLinesInFile)
+        Assert.Equal(0, Reader.ErrorNumber)
+    End Sub
+
+    <Fact>
+    Public Sub TableModeGivesOneTablePerBlock()
+        Dim Reader As clsFileReader = LoadSampleProfile(NewFolder(), Sub(P) P.Mode = clsFileReader.ParseMode.Table)
+        RunAfterLicenceCheck(Reader)
+        Assert.Equal(3, Reader.TableRank)
+        Assert.Equal({({({"1.0", "2.0", "3.0"}), ({"4.0", "5.0", "6.0"})}), ({({"7.0", "8.0", "9.0"})})}, Reader.Result)
+    End Sub
+End Class
