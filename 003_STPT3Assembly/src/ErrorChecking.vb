@@ -239,7 +239,51 @@ Public Module ErrorChecking
         errorList(232) = errorList(199)
         errorList(233) = errorList(199)
         errorList(234) = errorList(199)
+        errorList(235) = "Could not clear the start times"
+        errorList(236) = "Could not put all profiles in the batch"
+        errorList(237) = "Could not convert the batch list to lines"
+        errorList(238) = "Could not delete all profiles from the batch"
+        errorList(239) = "Could not select the profile in the database list"
+        errorList(240) = "Could not put the profile in the batch"
+        errorList(241) = "Could not delete the profile from the batch"
+        errorList(242) = "Could not select the profile in the batch list"
+        errorList(243) = "Could not convert the batch list to a single line"
+        errorList(244) = "Could not run the batch"
+        errorList(245) = "Could not change the variable row label setting"
+        errorList(246) = "Could not change the column labels setting"
+        errorList(247) = "Could not change the absolute line numbers setting"
+        errorList(248) = "Could not view the file"
+        errorList(249) = "Could not set the text flag from the selection"
+        errorList(250) = "Could not set the start flag from the selection"
+        errorList(251) = "Could not set the end flag from the selection"
+        errorList(252) = "Could not set the word delimiter from the selection"
+        errorList(253) = "Could not set the end of data from the selection"
     End Sub
+
+    ''' <summary>
+    ''' Error numbers of the GUI's handlers; their texts are set in InitializeErrors.
+    ''' </summary>
+    Public Enum STPT_3_GUI_ErrorNumber As Short
+        ButtonClearStartTimes_Click = 235
+        ButtonPutAllProfilesInBatch_Click = 236
+        ReturnVBCRInvisible = 237
+        ButtonDeleteAllProfilesFromBatch_Click = 238
+        TextBoxProfilesInDatabase_MouseClick = 239
+        ButtonPutProfileInBatch_Click = 240
+        ButtonDeleteProfileFromBatch_Click = 241
+        TextBoxProfilesInBatchFile_MouseClick = 242
+        ReturnSingleLineRTB = 243
+        ButtonRunBatch_Click = 244
+        CheckBoxRowLabelUseVariable_CheckedChanged = 245
+        CheckBoxColumnLabelsON_CheckedChanged = 246
+        CheckBoxAbsoluteLineNumbers_CheckedChanged = 247
+        ButtonViewFile_Click = 248
+        ToolStripButtonTextFlag_Click = 249
+        ToolStripButtonStartFlag_Click = 250
+        ToolStripButtonEndFlag_Click = 251
+        ToolStripButtonDelimiters_Click = 252
+        ToolStripButtonEndOfData_Click = 253
+    End Enum
 
     Public Class MyException
         Inherits System.Exception

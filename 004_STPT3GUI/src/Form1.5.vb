@@ -149,7 +149,7 @@ Partial Public Class Form1
             CheckBoxEndOfDataBlankLine.Checked = tmpFileReader.EndOfDataBlankLine
             CheckBoxWordDelimiterRegex.Checked = tmpFileReader.WordDelimiterRegex
             CheckBoxTextFilterRegex.Checked = tmpFileReader.TextFilterRegex
-            CheckBoxWordDelimiterRegex.Checked = tmpFileReader.WordDelimiterRegex
+            CheckBoxWordDelimiterMatchCase.Checked = tmpFileReader.WordDelimiterMatchCase
             CheckBoxExcelAppend.Checked = tmpFileReader.ExcelAppend
             CheckBoxDatabaseAppend.Checked = tmpFileReader.DatabaseAppend
             CheckBoxParseToFile.Checked = tmpFileReader.ParseToFile

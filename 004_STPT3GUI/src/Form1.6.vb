@@ -436,15 +436,15 @@ Partial Public Class Form1
                 ' Each table is preceded by a blank line. For tables of 2 and 3 entries
                 ' DisplayRowNumber holds " ", 1, 2, " ", 1, 2, 3, and the Split below adds one
                 ' empty final element after the last line break.
-                DisplayRowNumber.AppendLine(" ")
-                If Not IsNothing(tmpFileReader.ParsedLinesInFile) Then DisplayParsedLinesInFile.AppendLine(" ")
+                DisplayRowNumber.Append(" " & vbCrLf)
+                If Not IsNothing(tmpFileReader.ParsedLinesInFile) Then DisplayParsedLinesInFile.Append(" " & vbCrLf)
                 ' A Nothing table still gets its blank separator line but uses up no entries of
                 ' ParsedLinesInFile.
                 If IsNothing(tmpFileReader.Result(rm)) Then Continue For
 
                 For cm = 0 To UBound(tmpFileReader.Result(rm))
-                    DisplayRowNumber.AppendLine(rlf)
-                    If Not IsNothing(tmpFileReader.ParsedLinesInFile) Then DisplayParsedLinesInFile.AppendLine(tmpFileReader.ParsedLinesInFile(plf))
+                    DisplayRowNumber.Append(rlf & vbCrLf)
+                    If Not IsNothing(tmpFileReader.ParsedLinesInFile) Then DisplayParsedLinesInFile.Append(tmpFileReader.ParsedLinesInFile(plf) & vbCrLf)
                     plf = plf + 1
                     rlf = rlf + 1
                 Next

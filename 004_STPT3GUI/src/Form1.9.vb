@@ -48,7 +48,7 @@ Partial Public Class Form1
             Dim tt As TextStream = Nothing
             Dim holdline As String
             Dim emp(0) As String
-            If File.Exists(OptionsFile) Then
+            If System.IO.File.Exists(OptionsFile) Then
                 tt = aa.OpenTextFile(OptionsFile, IOMode.ForReading, False, Tristate.TristateUseDefault)
                 While (Not tt.AtEndOfStream)
                     holdline = tt.ReadLine()
@@ -99,7 +99,7 @@ Partial Public Class Form1
             End If
             ' PersonalFolder is joined to the file name with no separator added, so it must
             ' already end with one.
-            If File.Exists(PersonalFolder & "Font.bin") Then
+            If System.IO.File.Exists(PersonalFolder & "Font.bin") Then
                 Dim fs As New FileStream(PersonalFolder & "Font.bin", FileMode.Open)
                 Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 ' The file must hold a serialized Font; any other type fails the cast and ends as

@@ -533,11 +533,13 @@ Partial Public Class Form1 ' STPT 3.0
             If ListBoxDatabaseTypes2.SelectedIndex = 2 Then
                 ' SQL Server Names
                 Dim tmpDataExport1 As New STPT_3_Assembly.DataExportUI
-                ' The server list comes back as an Object and is added as one combo box entry.
+                ' Each server's name is the first column of its row in the list.
                 Dim tmpSQLServerList2 As Object = tmpDataExport1.GetSQLServerNames
 
                 ' Get SQL server names
-                ComboBoxServerName.Items.Add(tmpSQLServerList2)
+                For Each ServerRow As System.Data.DataRow In tmpSQLServerList2.Rows
+                    ComboBoxServerName.Items.Add(ServerRow.ItemArray(0))
+                Next
                 ' This block runs after the output-to-database block, so the server, user, schema,
                 ' password and integrated authentication controls follow the database type alone.
                 ' They are enabled only for the entry at index 2.

@@ -19,11 +19,11 @@ Public Module ParseSteps
     End Sub
 
     ''' <summary>
-    ''' Calls a member of the reader by name and throws what the member threw.
+    ''' Calls a member of Target, a reader or a form, by name and throws what the member threw.
     ''' </summary>
-    Public Function Invoke(ByVal Reader As clsFileReader, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+    Public Function Invoke(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
         Try
-            Return GetType(clsFileReader).GetMethod(Name, Members).Invoke(Reader, Args)
+            Return Target.GetType().GetMethod(Name, Members).Invoke(Target, Args)
         Catch ex As TargetInvocationException
             ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
             Return Nothing
