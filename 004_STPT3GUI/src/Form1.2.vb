@@ -460,7 +460,7 @@ Partial Public Class Form1
         '
         'TabPageParsingParameters
         '
-        Me.TabPageParsingParameters.BackColor = System.Drawing.Color.Transparent
+        Me.TabPageParsingParameters.BackColor = System.Drawing.SystemColors.Control
         Me.TabPageParsingParameters.Controls.Add(Me.TextBoxExecutionTimeMain)
         Me.TabPageParsingParameters.Controls.Add(Me.ButtonViewFile)
         Me.TabPageParsingParameters.Controls.Add(Me.LabelColumnWidth)

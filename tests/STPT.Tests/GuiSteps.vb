@@ -9,14 +9,14 @@ Imports STPT_3_GUI
 Public Module GuiSteps
 
     ''' <summary>
-    ''' The main form as the program opens it, with the options kept in a folder of the test's own.
+    ''' The main form as the program opens it, with the options kept in OptionsFolder, by default a
+    ''' new folder of the test's own.
     ''' </summary>
-    Public Function OpenMainForm() As Form1
-        PersonalFolder = NewFolder() & IO.Path.DirectorySeparatorChar
+    Public Function OpenMainForm(Optional ByVal OptionsFolder As String = Nothing) As Form1
+        PersonalFolder = If(OptionsFolder, NewFolder()) & IO.Path.DirectorySeparatorChar
         OptionsFile = PersonalFolder & "STPTOptions.txt"
         Dim Main As New Form1
-        Main.Show()
-        Application.DoEvents()
+        Xunit.Assert.Empty(AnswerDialogs(AddressOf Main.Show))
         Return Main
     End Function
 
