@@ -3,10 +3,11 @@
 ''' </summary>
 Public Module API
     ''' <summary>
-    ''' The zero-based number of the top line shown.
+    ''' The zero-based number of the top line shown: the line that fills most of the top row, as
+    ''' the box may be scrolled part of a line.
     ''' </summary>
     Public Function FirstVisibleLine(ByVal Box As RichTextBox) As Integer
-        Return Box.GetLineFromCharIndex(Box.GetCharIndexFromPosition(New Point(0, 0)))
+        Return Box.GetLineFromCharIndex(Box.GetCharIndexFromPosition(New Point(0, Box.Font.Height \ 2)))
     End Function
 
     ''' <summary>

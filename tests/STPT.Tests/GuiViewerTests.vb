@@ -30,9 +30,10 @@ Public Class GuiViewerTests
         Main.RichTextBoxFileViewer.SelectionStart = Main.RichTextBoxFileViewer.GetFirstCharIndexFromLine(150)
         Main.RichTextBoxFileViewer.ScrollToCaret()
         Application.DoEvents()
-        Dim Top As Integer = API.FirstVisibleLine(Main.RichTextBoxFileViewer)
-        Assert.True(Top > 100, "top line " & Top)
-        Assert.Equal(CStr(Top + 1), Main.RichTextBoxLineNumbers.Lines(0))
+        Dim TopNumber As Integer = CInt(Main.RichTextBoxLineNumbers.Lines(0))
+        Assert.True(TopNumber > 100, "top line " & TopNumber)
+        Dim TopOffset As Integer = Main.RichTextBoxFileViewer.GetPositionFromCharIndex(Main.RichTextBoxFileViewer.GetFirstCharIndexFromLine(TopNumber - 1)).Y
+        Assert.InRange(TopOffset, -Main.RichTextBoxFileViewer.Font.Height \ 2, Main.RichTextBoxFileViewer.Font.Height \ 2)
 
         Dim Other As String = WriteLines(NewFolder(), "other.txt", "first", "second")
         Raise(Main, "ToolStripButtonOpenFile_Click", ChooseFile(Other, "Open"))
