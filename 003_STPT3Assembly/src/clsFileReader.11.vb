@@ -230,7 +230,7 @@ Partial Public Class clsFileReader
                                 ReDim Preserve RegExResult_Final(RowNumber - 1)
                                 Result = RegExResult_Final
                                 LinesInFile = Nothing
-                                Exit Function
+                                Exit Do
                             End If
                             DataLine = TS.ReadLine()
                             ' Val gives 0 for a non-numeric line, so a malformed count still reads
@@ -255,7 +255,7 @@ Partial Public Class clsFileReader
                                 ReDim Preserve RegExResult_Final2(x)
                                 Result = RegExResult_Final2
                                 LinesInFile = Nothing
-                                Exit Function
+                                Exit Do
                             End If
                             DataLine = TS.ReadLine()
                             x = Val(DataLine)

@@ -98,8 +98,8 @@ Partial Public Class Form1
             tmpFileReader.ParseAllFilesPostParseOptions = ListBoxPostParseOptions.SelectedIndex + 1
             tmpFileReader.ParseAllFilesRedirFolderName = TextBoxParseAllFilesRedirFolderName.Text
             tmpFileReader.ParseAllFilesInDirectoryOverwrite = CheckBoxPostParseOverWrite.Checked
-            tmpFileReader.ProfilesInBatchFile = Replace(TextBoxProfilesInBatchFile.Text, vbLf, vbCrLf)
-            tmpFileReader.InsertionPoints = Replace(TextBoxInsertionPoints.Text, vbLf, vbCrLf)
+            tmpFileReader.ProfilesInBatchFile = Join(TextBoxProfilesInBatchFile.Lines, vbCrLf)
+            tmpFileReader.InsertionPoints = Join(TextBoxInsertionPoints.Lines, vbCrLf)
             tmpFileReader.WordDelimiterRegex = CheckBoxWordDelimiterRegex.Checked
             tmpFileReader.WordDelimiterMatchCase = CheckBoxWordDelimiterMatchCase.Checked
             tmpFileReader.EndOfDataRegex = CheckBoxEndOfDataRegex.Checked

@@ -26,7 +26,7 @@ Partial Public Class Form1
     Private Sub ButtonPutAllProfilesInBatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPutAllProfilesInBatch.Click
         Try
             If tmpFileReader.ProfilesInBatchFile = "" Then
-                tmpFileReader.ProfilesInBatchFile = Replace(TextBoxProfilesInDatabase.Text, Chr(10), vbCrLf)
+                tmpFileReader.ProfilesInBatchFile = Join(TextBoxProfilesInDatabase.Lines, vbCrLf)
             Else
                 tmpFileReader.ProfilesInBatchFile = tmpFileReader.ProfilesInBatchFile & vbCrLf & ReturnSingleLineRTB(TextBoxProfilesInDatabase.Text)
             End If
@@ -187,7 +187,9 @@ Partial Public Class Form1
     Private Function ReturnSingleLineRTB(ByVal InputText As String) As String
         Dim SplitString() As String
         Try
-            SplitString = Split(InputText, vbCrLf)
+            ' A RichTextBox's text has LF line ends on Windows but keeps CRLF under Mono; it is
+            ' read with LF ends on both.
+            SplitString = Split(Replace(InputText, vbCrLf, vbLf), vbCrLf)
             ReturnSingleLineRTB = Join(SplitString, " & vbCrLf & ")
         Catch
             ErrNum = ErrorChecking.STPT_3_GUI_ErrorNumber.ReturnSingleLineRTB

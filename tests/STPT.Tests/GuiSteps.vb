@@ -1,4 +1,5 @@
 Imports STPT_3_Assembly
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports STPT_3_GUI
 
@@ -25,7 +26,11 @@ Public Module GuiSteps
     ''' answers the dialogs it opens with Answers (see AnswerDialogs).
     ''' </summary>
     Public Function Raise(ByVal Form As Form, ByVal Handler As String, ByVal ParamArray Answers() As Action(Of Form)) As List(Of String)
-        Return AnswerDialogs(Sub() Invoke(Form, Handler, Form, EventArgs.Empty), Answers)
+        Dim Args As EventArgs = EventArgs.Empty
+        If Form.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).GetParameters()(1).ParameterType Is GetType(MouseEventArgs) Then
+            Args = New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        End If
+        Return AnswerDialogs(Sub() Invoke(Form, Handler, Form, Args), Answers)
     End Function
 
     ''' <summary>

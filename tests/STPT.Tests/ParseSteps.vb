@@ -10,8 +10,8 @@ Imports STPT_3_Assembly
 Public Module ParseSteps
     Private Const Members As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    Public Function GetField(ByVal Reader As clsFileReader, ByVal Name As String) As Object
-        Return GetType(clsFileReader).GetField(Name, Members).GetValue(Reader)
+    Public Function GetField(ByVal Target As Object, ByVal Name As String) As Object
+        Return Target.GetType().GetField(Name, Members).GetValue(Target)
     End Function
 
     Public Sub SetField(ByVal Reader As clsFileReader, ByVal Name As String, ByVal Value As Object)

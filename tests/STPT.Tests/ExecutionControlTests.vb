@@ -1,0 +1,79 @@
+Imports STPT_3_Assembly
+Imports Xunit
+
+''' <summary>
+''' Folder, batch and schedule runs all call Parse, which refuses without a registration key: these
+''' tests check what they do before Parse and that each stops at the check.
+''' </summary>
+Public Class ExecutionControlTests
+
+    <Fact>
+    Public Sub FolderParsingChecksItsRedirectFolderAndStopsAtTheLicenceCheckWithFilesUnchanged()
+        Dim Folder As String = NewFolder()
+        Dim Incoming As String = IO.Path.Combine(Folder, "incoming")
+        IO.Directory.CreateDirectory(Incoming)
+        WriteLines(Incoming, "a.txt", "Section A", "x", "1 2")
+        WriteLines(Incoming, "b.txt", "Section B", "x", "3 4")
+        WriteLines(Incoming, "skip.log", "not parsed")
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(Folder, Sub(P)
+                                                                                  P.ParseAllFilesInDirectoryOption = True
+                                                                                  P.ParseAllFilesFolderName = Incoming
+                                                                                  P.ParseAllFilesFilter = "*.txt"
+                                                                                  P.ParseAllFilesPostParseOptions = clsFileReader.PostParseOptions.Move
+                                                                              End Sub)
+        Assert.Throws(Of ErrorChecking.MyException)(Function() Reader.ParseAllFilesInDirectory())
+        Assert.Equal("Directory has not been specified for Copy or Move operations for parsed files", Reader.ErrorDescription)
+        Assert.Equal(IO.Path.Combine(Folder, "report.txt"), Reader.FileName)
+
+        Reader.ParseAllFilesRedirFolderName = IO.Path.Combine(Folder, "done")
+        IO.Directory.CreateDirectory(Reader.ParseAllFilesRedirFolderName)
+        Assert.Throws(Of ErrorChecking.MyException)(Function() Reader.ParseAllFilesInDirectory())
+        Assert.Equal(57, Reader.ErrorNumber)
+        Assert.Contains(IO.Path.GetFileName(Reader.FileName), {"a.txt", "b.txt"})
+        Assert.Equal(Incoming, IO.Path.GetDirectoryName(Reader.FileName))
+        Assert.Equal({"a.txt", "b.txt", "skip.log"}, IO.Directory.GetFiles(Incoming).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(N) N))
+        Assert.Empty(IO.Directory.GetFiles(Reader.ParseAllFilesRedirFolderName))
+
+        Assert.True(Reader.GetFileAndDirectoryData(Incoming, "*.txt"))
+        Assert.Equal({"a.txt", "b.txt"}, Reader.DirectoryFileNames.OrderBy(Function(N) N))
+        Assert.Equal(New IO.FileInfo(IO.Path.Combine(Incoming, "a.txt")).Length, Reader.DirectoryFileSizes(Array.IndexOf(Reader.DirectoryFileNames, "a.txt")))
+        Assert.Throws(Of ErrorChecking.MyException)(Function() Reader.GetFileAndDirectoryData(IO.Path.Combine(Folder, "missing")))
+        Assert.Equal(207, Reader.ErrorNumber)
+    End Sub
+
+    <Fact>
+    Public Sub ABatchLoadsItsProfilesInTurnAndStopsAtTheLicenceCheck()
+        Dim Folder As String = NewFolder()
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(Folder, Sub(P) P.TextFlag = "not in the text")
+        Reader.TextFlag = "Section"
+        Reader.AddProfile("Second")
+        Reader.LoadProfile("Sample")
+        Reader.ProfilesInBatchFile = "Second" & vbCrLf & "Sample"
+        Reader.RunBatch = True
+        Reader.UpdateProfile()
+        Assert.Throws(Of ErrorChecking.MyException)(Function() Reader.RunAllFilesInBatch())
+        Assert.Equal("Batch parsing failed", Reader.ErrorDescription)
+        Assert.Equal("Second", Reader.Profile)
+        Assert.Equal("Section", Reader.TextFlag)
+        Assert.Null(Reader.Result)
+    End Sub
+
+    <Fact>
+    Public Sub TheScheduleRunsTheProfileAtItsStartTimeAndStopsAtTheLicenceCheck()
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.StartTimes = Now.AddSeconds(2).ToString())
+        Dim Timer As Timers.Timer = GetField(Reader, "ClassTimer")
+        Dim Before As Integer = ExecutedNumber
+        ErrNum = 0
+        Reader.ScheduleOn = True
+        Assert.True(Timer.Enabled)
+        Threading.Thread.Sleep(1000)
+        Assert.Equal(0, Reader.ErrorNumber)
+        Threading.Thread.Sleep(3500)
+        Assert.Equal(163, Reader.ErrorNumber)
+        Assert.False(Timer.Enabled)
+        Assert.Equal(Before, ExecutedNumber)
+        Reader.ScheduleOn = True
+        Reader.ScheduleOn = False
+        Assert.False(Timer.Enabled)
+    End Sub
+End Class
