@@ -105,6 +105,7 @@ Public Class ProfileDatabaseTests
         Assert.Equal("DATA", Reader.TextFlag)
         Assert.Equal(2, Reader.Mode)
         Assert.Equal(0, Reader.LinesRelativeToTextFlag)
+        Assert.Equal("", Reader.AbsoluteLinenumbers)
         Assert.Equal(1, Reader.EndFlagOccurrence)
         Assert.True(Reader.LoadProfile("Second"))
         Assert.Equal("3:4", Reader.AbsoluteLinenumbers)
