@@ -202,10 +202,10 @@ Partial Public Class clsFileReader
         Dim CreateRecord As New DataExportUI
         CreateRecord.DatabaseName = DBN
         CreateRecord.TableName = TableName
-        ' DatabaseAppend alone adds rows to the table. Earlier records are deleted only when
-        ' AlterTable is set.
+        ' DatabaseAppend alone lets the rows be added to the table. Earlier records are deleted
+        ' only when DatabaseAppend is off.
         CreateRecord.AlterTable = AlterTable Or DBAppend
-        CreateRecord.DeletePreviousRecords = AlterTable
+        CreateRecord.DeletePreviousRecords = Not DBAppend
         CreateRecord.CreateTable = CreateTable
         ' Database types other than these three leave ExportAs at its default.
         If DBType = DatabaseType.MSAccessEarlierThan2007 Then

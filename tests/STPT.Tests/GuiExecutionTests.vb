@@ -166,4 +166,32 @@ Public Class GuiExecutionTests
         Assert.Equal({"T", "P"}, Reopened.TextBoxColumnLabels.Lines)
         Reopened.Close()
     End Sub
+    <Fact>
+    Public Sub BehindTheLicenceCheckRunProfileShowsTheResultAndWritesTheChosenOutputs()
+        Dim Folder As String = NewFolder()
+        Dim Main As Form1 = OpenSampleDatabase(Folder)
+        Main.TextBoxTextFileName.Text = IO.Path.Combine(Folder, "rows.txt")
+        Main.CheckBoxOutputToExcel.Checked = True
+        Main.TextBoxWorkbookName.Text = IO.Path.Combine(Folder, "rows.xlsx")
+        Main.CheckBoxOutputToDatabase.Checked = True
+        Main.TextBoxDatabaseName.Text = IO.Path.Combine(Folder, "rows.accdb")
+        Main.TextBoxTableName.Text = "Rows"
+        Main.ListBoxDatabaseTypes2.SelectedIndex = 0
+        Invoke(Main, "GetDataFromForms")
+        Dim Reader As clsFileReader = GetField(Main, "tmpFileReader")
+        RunAfterLicenceCheck(Reader)
+        Invoke(Main, "DisplayResults", Reader.Result, Reader.TableRank)
+        Invoke(Main, "UpdateLineNumbers", Main.RichTextBoxOutput, Main.RichTextBoxLineNumbersOutput, CByte(0))
+        Invoke(Main, "UpdateLineNumbers", Main.RichTextBoxOutput, Main.RichTextBoxLinesInFile, CByte(1))
+        Invoke(Main, "PrintExecutionTime", Reader.Runtime)
+        Assert.Equal({"1.0||2.0||3.0", "4.0||5.0||6.0", "7.0||8.0||9.0"}, Main.RichTextBoxOutput.Lines)
+        Assert.Equal({"1", "2", "3"}, Main.RichTextBoxLineNumbersOutput.Lines.Take(3))
+        Assert.Equal({"4", "5", "9"}, Main.RichTextBoxLinesInFile.Lines.Take(3))
+        Assert.Equal(3, Main.TreeViewOutputStructure.GetNodeCount(False))
+        Assert.Equal(CStr(Reader.Runtime), Main.TextBoxExecutionTimeMain.Text)
+        For Each Output As String In {"rows.txt", "rows.xlsx", "rows.accdb"}
+            Assert.True(IO.File.Exists(IO.Path.Combine(Folder, Output)), Output)
+        Next
+        Main.Close()
+    End Sub
 End Class
