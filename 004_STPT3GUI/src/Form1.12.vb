@@ -383,17 +383,17 @@ Partial Public Class Form1
                 Me.ComboBoxServerName.Items.Add(tmpDT.Rows(i).ItemArray(0))
             Next
 
-            ' With no rows, the connection fields keep whatever enabled state they had before.
+            ' With no rows, as under Mono, which has no server list, the server is typed in.
             If tmpDT.Rows.Count > 0 Then
                 ' Selecting the first server raises ComboBoxServerName_SelectedIndexChanged, which
                 ' sets FormHasChanged again.
                 Me.ComboBoxServerName.SelectedIndex = 0
-                Me.ComboBoxServerName.Enabled = True
-                Me.TextBoxUserName.Enabled = True
-                Me.TextBoxSchemaName.Enabled = True
-                Me.TextBoxPassword.Enabled = True
-                Me.CheckBoxUseIntegratedAuthentication.Enabled = True
             End If
+            Me.ComboBoxServerName.Enabled = True
+            Me.TextBoxUserName.Enabled = True
+            Me.TextBoxSchemaName.Enabled = True
+            Me.TextBoxPassword.Enabled = True
+            Me.CheckBoxUseIntegratedAuthentication.Enabled = True
 
         Else
             ' Any other export type disables the connection fields, but their contents are kept.

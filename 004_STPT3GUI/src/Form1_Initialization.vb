@@ -518,6 +518,7 @@ Partial Public Class Form1 ' STPT 3.0
                 Next
             End If
 
+            ComboBoxServerName.Text = tmpFileReader.ServerName
             TextBoxSchemaName.Text = tmpFileReader.SchemaName
             TextBoxUserName.Text = tmpFileReader.UserName
             TextBoxPassword.Text = tmpFileReader.Password

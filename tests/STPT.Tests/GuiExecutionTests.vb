@@ -194,4 +194,30 @@ Public Class GuiExecutionTests
         Next
         Main.Close()
     End Sub
+    <Fact>
+    Public Sub SqlServerSettingsAreChosenSavedAndLoadedWithTheProfile()
+        Dim Folder As String = NewFolder()
+        Dim Main As Form1 = OpenSampleDatabase(Folder)
+        Main.CheckBoxOutputToDatabase.Checked = True
+        Main.ListBoxDatabaseTypes2.SelectedIndex = 2
+        Assert.Empty(Main.ComboBoxServerName.Items)
+        Assert.True(Main.ComboBoxServerName.Enabled)
+        Main.ComboBoxServerName.Text = "127.0.0.1,14330"
+        Main.TextBoxSchemaName.Text = "dbo"
+        Main.TextBoxUserName.Text = "stpt"
+        Main.TextBoxPassword.Text = "stpt-secret"
+        Main.CheckBoxUseIntegratedAuthentication.Checked = False
+        Assert.Empty(Raise(Main, "ToolStripButtonProfileUpdate_Click"))
+        Main.Close()
+
+        Dim Reopened As Form1 = OpenMainForm()
+        Assert.Single(Raise(Reopened, "ToolStripButtonOpenDatabase_Click", ChooseFile(IO.Path.Combine(Folder, "sample.stp"), "Open")))
+        Assert.Equal(2, Reopened.ListBoxDatabaseTypes2.SelectedIndex)
+        Assert.Equal("127.0.0.1,14330", Reopened.ComboBoxServerName.Text)
+        Assert.Equal("dbo", Reopened.TextBoxSchemaName.Text)
+        Assert.Equal("stpt", Reopened.TextBoxUserName.Text)
+        Assert.Equal("stpt-secret", Reopened.TextBoxPassword.Text)
+        Assert.False(Reopened.CheckBoxUseIntegratedAuthentication.Checked)
+        Reopened.Close()
+    End Sub
 End Class
