@@ -14,8 +14,8 @@ Public Module ParseSteps
         Return Target.GetType().GetField(Name, Members).GetValue(Target)
     End Function
 
-    Public Sub SetField(ByVal Reader As clsFileReader, ByVal Name As String, ByVal Value As Object)
-        GetType(clsFileReader).GetField(Name, Members).SetValue(Reader, Value)
+    Public Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
+        Target.GetType().GetField(Name, Members).SetValue(Target, Value)
     End Sub
 
     ''' <summary>
