@@ -14,10 +14,18 @@ Public Class RichTextBoxEx
     Public Function FormatRange(ByVal measureOnly As Boolean, ByVal e As PrintPageEventArgs, ByVal charFrom As Integer, ByVal charTo As Integer) As Integer
         Dim PageText As String = Text.Substring(charFrom, charTo - charFrom)
         Dim CharsFitted, LinesFilled As Integer
-        Using Format As New StringFormat(StringFormatFlags.LineLimit)
-            e.Graphics.MeasureString(PageText, Font, e.MarginBounds.Size, Format, CharsFitted, LinesFilled)
-            If Not measureOnly Then e.Graphics.DrawString(PageText.Substring(0, CharsFitted), Font, Brushes.Black, e.MarginBounds, Format)
+        ' The page is laid out in points: Mono's printer graphics place text in points whatever
+        ' the page unit, so in points the text stays inside the margins there too. MarginBounds
+        ' is in hundredths of an inch. LineLimit lays out only the whole lines that fit; NoClip,
+        ' as Mono clips text drawn in points on a preview page short of its rectangle.
+        Dim PageUnit As GraphicsUnit = e.Graphics.PageUnit
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim Margins As New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+        Using Format As New StringFormat(StringFormatFlags.LineLimit Or StringFormatFlags.NoClip)
+            e.Graphics.MeasureString(PageText, Font, Margins.Size, Format, CharsFitted, LinesFilled)
+            If Not measureOnly Then e.Graphics.DrawString(PageText.Substring(0, CharsFitted), Font, Brushes.Black, Margins, Format)
         End Using
+        e.Graphics.PageUnit = PageUnit
         Return charFrom + CharsFitted
     End Function
 
