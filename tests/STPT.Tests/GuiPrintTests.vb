@@ -72,6 +72,7 @@ Public Class GuiPrintTests
             Assert.StartsWith("Line ", OnPage)
             Assert.Equal(OnPage.Split(ControlChars.Lf).Length, LinesDrawn(Pages(Page)))
         Next
+        Main.Close()
     End Sub
 
     <Fact>
@@ -88,5 +89,6 @@ Public Class GuiPrintTests
         Assert.Equal(197, Main.PrintDocument1.DefaultPageSettings.Margins.Top, 1.0)
         Dim Landscape As Integer = PreviewPages(Main).Length
         Assert.True(Landscape > Portrait, Landscape & " landscape pages against " & Portrait)
+        Main.Close()
     End Sub
 End Class
