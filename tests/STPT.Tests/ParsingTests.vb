@@ -34,6 +34,8 @@ Public Class ParsingTests
         Assert.Equal("Valid registration key required to use STPT", Refused.Message)
         Assert.False(Reader.checkRegKey())
         Assert.False(Reader.checkDemoKey())
+        Assert.Equal(0, Reader.getDemoTimeRemaining())
+        Assert.False(Reader.enterKey("ABCDEFGH123456WXYZ"))
         Assert.False(IO.File.Exists(IO.Path.Combine(Folder, "out.txt")))
         Assert.Null(Reader.Result)
     End Sub
