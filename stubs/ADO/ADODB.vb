@@ -69,7 +69,6 @@ Namespace ADODB
     ''' through Fields since the last Update, inserting the row the first time.
     ''' </summary>
     Public Class Recordset
-        Private Conn As Connection
         Private TableName As String
         Private RowId As Long = -1
         Private ReadOnly Pending As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
@@ -77,7 +76,7 @@ Namespace ADODB
         Public Property ActiveConnection As Connection
 
         Public Sub Open(ByVal Source As String, ByVal ActiveConnection As Connection, ByVal CursorType As CursorTypeEnum, ByVal LockType As LockTypeEnum)
-            Conn = ActiveConnection
+            Me.ActiveConnection = ActiveConnection
             TableName = Source
         End Sub
 
@@ -93,7 +92,7 @@ Namespace ADODB
         End Property
 
         Public Sub Update()
-            Using Command As SqliteCommand = Conn.Sqlite.CreateCommand()
+            Using Command As SqliteCommand = ActiveConnection.Sqlite.CreateCommand()
                 Dim Names As New List(Of String)
                 Dim Index As Integer = 0
                 For Each Entry As KeyValuePair(Of String, Object) In Pending
