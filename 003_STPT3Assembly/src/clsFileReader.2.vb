@@ -142,16 +142,16 @@ Partial Public Class clsFileReader
                                         End If
                                     End If
                                 Else    'the text flag exists but the TFO doesn't
-                                    TextFlagDetected = True
+                                    TextFlagDetected = StartFlagDetected
 
-                                    .TextFlagLineNumbers.Append(CStr(LineNumber) & vbCrLf)
+                                    If StartFlagDetected Then .TextFlagLineNumbers.Append(CStr(LineNumber) & vbCrLf)
                                 End If
 
                             End If
                         Else    'text flag is empty, all Start Flag occurrences are candidates
                             ' FlagCount still holds the start flag test here, so with a start flag
-                            ' set, the start flag lines themselves are recorded.
-                            TextFlagDetected = True
+                            ' set, the start flag lines of the chosen blocks are recorded.
+                            TextFlagDetected = StartFlagDetected
                             GrayReset = True
                         End If
 

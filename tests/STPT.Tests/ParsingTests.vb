@@ -57,4 +57,25 @@ Public Class ParsingTests
         Assert.Equal(3, Reader.TableRank)
         Assert.Equal({({({"1.0", "2.0", "3.0"}), ({"4.0", "5.0", "6.0"})}), ({({"7.0", "8.0", "9.0"})})}, Reader.Result)
     End Sub
+
+    <Fact>
+    Public Sub AStartFlagOccurrenceChoosesItsBlockWithOrWithoutATextFlag()
+        Dim Folder As String = NewFolder()
+        Dim Blocks As String = WriteLines(Folder, "runs.txt", "Log", "Run: 1", "id 10", "x 1", "End", "Run: 2", "id 20", "x 2", "End", "Run: 3", "id 30", "x 3", "End")
+        Dim SecondRun = Function(TextFlag As String) LoadSampleProfile(Folder, Sub(P)
+                                                                                   P.FileName = Blocks
+                                                                                   P.StartFlag = "Run:"
+                                                                                   P.StartFlagOccurrence = "2"
+                                                                                   P.EndFlag = "End"
+                                                                                   P.TextFlag = TextFlag
+                                                                                   P.LinesRelativeToTextFlag = 1
+                                                                                   P.GetNLines = "1"
+                                                                               End Sub)
+        Dim WithoutTextFlag As clsFileReader = SecondRun("")
+        RunAfterLicenceCheck(WithoutTextFlag)
+        Assert.Equal({7}, WithoutTextFlag.ParsedLinesInFile)
+        Dim WithTextFlag As clsFileReader = SecondRun("id")
+        RunAfterLicenceCheck(WithTextFlag)
+        Assert.Equal({8}, WithTextFlag.ParsedLinesInFile)
+    End Sub
 End Class
