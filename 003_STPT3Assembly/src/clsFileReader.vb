@@ -927,7 +927,7 @@ Partial Public Class clsFileReader
                             End If
                             ' When the filter runs, its outcome alone sets KeepLine. SI True keeps
                             ' only matching lines, and SI False keeps only non-matching ones.
-                            If Not MaxReached AndAlso RetrieveSelection AndAlso TextFilter <> "" Then
+                            If RetrieveSelection AndAlso TextFilter <> "" Then
                                 If Not TFilterRegex Then
                                     If TextFilterMatchCase Then
                                         FlagPosition = InStr(CurrentText, TextFilter, CompareMethod.Binary)

@@ -108,6 +108,10 @@ Public Class OutputTests
         Assert.Equal({({"1.0", "3.0"}), ({"4.0", "6.0"}), ({"7.0", "9.0"})}, Filtered(True, Sub(P) P.ColumnFilter = "1 3"))
         Assert.Equal({({"4.0", "5.0", "6.0"})}, Filtered(True, Sub(P) P.TextFilter = "5.0"))
         Assert.Equal({({"1.0", "2.0", "3.0"}), ({"7.0", "8.0", "9.0"})}, Filtered(False, Sub(P) P.TextFilter = "5.0"))
+        Assert.Equal({({"1.0", "2.0", "3.0"})}, Filtered(True, Sub(P)
+                                                                  P.GetNLines = "1:2"
+                                                                  P.TextFilter = "1.0"
+                                                              End Sub))
         Assert.Equal({({"3.0", "1.0"}), ({"6.0", "4.0"}), ({"9.0", "7.0"})}, Filtered(False, Sub(P) P.ReOrderRowElements = "3 1"))
         Assert.Equal({({"3.0", "2.0"}), ({"6.0", "5.0"}), ({"9.0", "8.0"})}, Filtered(False, Sub(P) P.ReOrderRowElements = "0 -1"))
         Dim Refused As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.ReOrderRowElements = "3 one")
