@@ -126,7 +126,7 @@ Partial Public Class clsFileReader
                 For i = 0 To UBoundR
                     'QUALETRO 3.45.0 moved from bottom and sure that structural elements are skipped and all rowcounters are incremented
                     If RS = True And Not IsNothing(RowFilterArray) Then
-                        If (IsInRange((i + 1), RowFilterArray) And Not SI) Or (Not IsInRange((i + 1), RowFilterArray) And SI And Not ParseToFile) Then
+                        If (IsInRange((i + 1), RowFilterArray) And Not SI And Not ParseToFile) Or (Not IsInRange((i + 1), RowFilterArray) And SI And Not ParseToFile) Then
                             'Mark out the structural element line at LinesInFile array, to cancel it on the output
                             LinesInFile(i) = -1
                             GoTo NextRow

@@ -49,7 +49,11 @@ Public Class OutputTests
                                                          P.ParseToFile = True
                                                          P.ParseToFileFileName = IO.Path.Combine(Folder, "rows.csv")
                                                          P.ParseToFileDataDelimiter = ","
+                                                         P.RetrieveSelection = True
+                                                         P.SelectionInclude = False
+                                                         P.RowFilter = "2"
                                                      End Sub)
+        ' Row filters are not applied to parse to file.
         Assert.Null(Reader.Result)
         Assert.Equal({"1.0,2.0,3.0", "4.0,5.0,6.0", "7.0,8.0,9.0"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "rows.csv")))
         Parsed(Folder, Sub(P)
