@@ -109,7 +109,7 @@ Partial Public Class clsFileReader
 
       'write results to the top left arry range
       If ExcelAppend = False Then
-        If WWorkSheetRange = vbNullString Then WWorkSheetRange = "$A$1"
+        If WWorkSheetRange = vbNullString Then WWorkSheetRange = "A1"
         ' xlApp.Range resolves against the active sheet, so the sheet must be selected before this
         ' line.
         cellArrayRange = xlApp.Range(WWorkSheetRange)

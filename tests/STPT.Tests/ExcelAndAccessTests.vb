@@ -52,6 +52,21 @@ Public Class ExcelAndAccessTests
         Assert.Equal(10, SheetCells(Workbook, "Results").Length)
     End Sub
 
+    <Fact>
+    Public Sub AProfileWithoutATopLeftCellParsesIntoItsWorkbookAgain()
+        Dim Workbook As String = IO.Path.Combine(NewFolder(), "parsed.xlsx")
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P)
+                                                                                     P.WriteToExcelFile = True
+                                                                                     P.WorkbookName = Workbook
+                                                                                     P.WorksheetName = "Parsed"
+                                                                                     P.ExcelAppend = False
+                                                                                 End Sub)
+        RunAfterLicenceCheck(Reader)
+        IO.File.Delete(Workbook)
+        RunAfterLicenceCheck(Reader)
+        Assert.Equal({"A1=1.0", "B1=2.0", "C1=3.0", "A2=4.0", "B2=5.0", "C2=6.0", "A3=7.0", "B3=8.0", "C3=9.0"}, SheetCells(Workbook, "Parsed"))
+    End Sub
+
     <Theory>
     <InlineData(clsFileReader.DatabaseType.MSAccess2007)>
     <InlineData(clsFileReader.DatabaseType.MSAccessEarlierThan2007)>
