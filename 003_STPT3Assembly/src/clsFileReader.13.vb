@@ -421,9 +421,9 @@ Partial Public Class clsFileReader
     Private Function removeExcessCRLF(ByVal Instring As String) As String
 
         Try
-            ' Each doubled CRLF is removed entirely, not collapsed to one, so "a" CRLF CRLF "b"
-            ' becomes "ab". One trailing CRLF is then dropped.
-            Instring = Replace(Instring, vbCrLf & vbCrLf, "")
+            ' Each doubled CRLF is collapsed to one, so "a" CRLF CRLF "b" becomes "a" CRLF "b". One
+            ' trailing CRLF is then dropped.
+            Instring = Replace(Instring, vbCrLf & vbCrLf, vbCrLf)
             If Right(Instring, 2) = vbCrLf Then
                 removeExcessCRLF = Instring.Remove(Len(Instring) - 2)
             Else

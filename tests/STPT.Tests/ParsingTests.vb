@@ -78,4 +78,17 @@ Public Class ParsingTests
         RunAfterLicenceCheck(WithTextFlag)
         Assert.Equal({8}, WithTextFlag.ParsedLinesInFile)
     End Sub
+
+    <Fact>
+    Public Sub DelimitersMarkedInTheViewerAndPickedFromExtendedAsciiEachSplitWords()
+        Dim Folder As String = NewFolder()
+        Dim Reader As clsFileReader = LoadSampleProfile(Folder, Sub(P)
+                                                                    P.FileName = WriteLines(Folder, "marked.txt", "Section", "a;b" & ChrW(167) & "c", "")
+                                                                    P.LinesRelativeToTextFlag = 1
+                                                                    P.SpaceDelimited = False
+                                                                    P.WordDelimiter = ";" & vbCrLf & vbCrLf & ChrW(167)
+                                                                End Sub)
+        RunAfterLicenceCheck(Reader)
+        Assert.Equal({({"a", "b", "c"})}, Reader.Result)
+    End Sub
 End Class
