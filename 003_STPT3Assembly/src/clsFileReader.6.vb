@@ -466,7 +466,7 @@ Partial Public Class clsFileReader
 
                 ' Copying resumes at the next profile's first line, so the old lines of this
                 ' profile and its old separator are dropped. When it is the last profile, nothing
-                ' after its first line is kept.
+                ' after its first line is kept, and the file ends as AddProfile ends it.
                 If Not ProfileStartPosition = -1 Then
 
                     For i = ProfileStartPosition To UBound(EntireDatabaseContentsArray)
@@ -481,6 +481,7 @@ Partial Public Class clsFileReader
                 ' In this branch the whole file text is rebuilt from the array, so any text held
                 ' only in EntireDatabaseContents is replaced.
                 EntireDatabaseContents = Join(EntireDatabaseContentsArray, vbNewLine)
+                If ProfileStartPosition = -1 Then EntireDatabaseContents &= vbNewLine
 
             ElseIf ProfileExist = False And CreateNewProfile = False Then
 

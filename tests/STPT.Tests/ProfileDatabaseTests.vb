@@ -90,6 +90,10 @@ Public Class ProfileDatabaseTests
         Assert.True(Reopened.ProfileExists("Three"))
         Reopened.LoadProfile("Three")
         Assert.Equal("flag Three", Reopened.TextFlag)
+        Assert.True(Reopened.UpdateProfile())
+        Dim Updated As String = IO.File.ReadAllText(Database)
+        Assert.True(New clsFileReader().OpenDatabase(Database))
+        Assert.Equal(Updated, IO.File.ReadAllText(Database))
     End Sub
 
     <Fact>
