@@ -443,7 +443,7 @@ Partial Public Class clsFileReader
 
         Dim RegKey As RegistryKey = Registry.CurrentUser
         If SerialNumber = "" Then
-            RegKey = RegKey.CreateSubKey("Software\\Fabrikam Tools\\STPT")
+            RegKey = RegKey.CreateSubKey("Software\\BraveLin\\STPT")
             SerialNumber = decrypt(RegKey.GetValue("STIRK"))
             RegKey.Close()
         End If
@@ -489,7 +489,7 @@ Partial Public Class clsFileReader
         If CompVal = 0 And Len(SerialNumber) = SNlength Then
             checkRegKey = True
             RegKey = Registry.CurrentUser
-            RegKey = RegKey.OpenSubKey("Software\\Fabrikam Tools\\STPT", True)
+            RegKey = RegKey.OpenSubKey("Software\\BraveLin\\STPT", True)
             RegKey.SetValue("STILAD", encrypt(Date.Now.ToString))
             RegKey.Close()
         Else
