@@ -57,7 +57,7 @@ Namespace Interop.Scripting.StrongNamed
 
     ''' <summary>
     ''' Reads or writes one text file. Line is the 1-based number of the next line to be read;
-    ''' written lines end with CRLF.
+    ''' written lines end with CRLF, and a file not asked for as Unicode has no byte-order mark.
     ''' </summary>
     Public Class TextStream
         Private ReadOnly Reader As StreamReader
@@ -65,7 +65,7 @@ Namespace Interop.Scripting.StrongNamed
         Private LineNumber As Integer = 1
 
         Friend Sub New(ByVal FilePath As String, ByVal Mode As IOMode, ByVal Format As Tristate)
-            Dim FileEncoding As Encoding = If(Format = Tristate.TristateTrue, Encoding.Unicode, Encoding.Default)
+            Dim FileEncoding As Encoding = If(Format = Tristate.TristateTrue, Encoding.Unicode, New UTF8Encoding(False))
             If Mode = IOMode.ForReading Then
                 Reader = New StreamReader(FilePath, FileEncoding, True)
             Else

@@ -21,7 +21,7 @@ Public Class OutputTests
                                                        P.DataFileName = IO.Path.Combine(Folder, "rows.prd")
                                                        P.SaveDataDelimiter = ";"
                                                    End Sub)
-        Assert.Equal("1.0;2.0;3.0" & vbCrLf & "4.0;5.0;6.0" & vbCrLf & "7.0;8.0;9.0" & vbCrLf, IO.File.ReadAllText(IO.Path.Combine(Folder, "rows.txt")))
+        Assert.Equal("1.0;2.0;3.0" & vbCrLf & "4.0;5.0;6.0" & vbCrLf & "7.0;8.0;9.0" & vbCrLf, System.Text.Encoding.UTF8.GetString(IO.File.ReadAllBytes(IO.Path.Combine(Folder, "rows.txt"))))
         Dim Loaded As New clsFileReader
         Assert.True(Loaded.LoadParsedData(IO.Path.Combine(Folder, "rows.prd")))
         Assert.Equal(2, Loaded.TableRank)
