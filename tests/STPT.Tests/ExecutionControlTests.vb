@@ -60,15 +60,20 @@ Public Class ExecutionControlTests
 
     <Fact>
     Public Sub TheScheduleRunsTheProfileAtItsStartTimeAndStopsAtTheLicenceCheck()
-        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.StartTimes = Now.AddSeconds(2).ToString())
+        Dim StartTime As Date = CDate(Now.AddSeconds(10).ToString())
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.StartTimes = StartTime.ToString())
         Dim Timer As Timers.Timer = GetField(Reader, "ClassTimer")
         Dim Before As Integer = ExecutedNumber
         ErrNum = 0
         Reader.ScheduleOn = True
-        Assert.True(Timer.Enabled)
         Threading.Thread.Sleep(1000)
-        Assert.Equal(0, Reader.ErrorNumber)
-        Threading.Thread.Sleep(3500)
+        ' A start time runs when a tick comes within 5 seconds of it; read before that, nothing has run.
+        Dim Waiting As Boolean = Timer.Enabled And Reader.ErrorNumber = 0
+        If Now < StartTime.AddSeconds(-6) Then Assert.True(Waiting)
+        Dim Waited As Stopwatch = Stopwatch.StartNew()
+        While Reader.ErrorNumber <> 163 And Waited.ElapsedMilliseconds < 20000
+            Threading.Thread.Sleep(100)
+        End While
         Assert.Equal(163, Reader.ErrorNumber)
         Assert.False(Timer.Enabled)
         Assert.Equal(Before, ExecutedNumber)

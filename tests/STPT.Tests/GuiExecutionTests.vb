@@ -88,18 +88,28 @@ Public Class GuiExecutionTests
         Dim Main As Form1 = OpenSampleDatabase(NewFolder())
         Dim Reader As clsFileReader = GetField(Main, "tmpFileReader")
         Dim ClassTimer As Timers.Timer = GetField(Reader, "ClassTimer")
-        Main.TextBoxStartTimes.Text = Now.AddSeconds(2).ToString()
+        Dim StartTime As Date = CDate(Now.AddSeconds(10).ToString())
+        Main.TextBoxStartTimes.Text = StartTime.ToString()
         ErrNum = 0
         Main.CheckBoxSchedule.Checked = True
+        ' A start time runs when a tick comes within 5 seconds of it; read before that, the library
+        ' timer is still waiting.
+        Dim Waiting As Boolean = ClassTimer.Enabled
+        If Now < StartTime.AddSeconds(-6) Then Assert.True(Waiting)
         Assert.True(Main.Timer1.Enabled)
-        Assert.True(ClassTimer.Enabled)
         Assert.Equal(Main.TextBoxStartTimes.Text, Reader.StartTimes)
         Dim Waited As Stopwatch = Stopwatch.StartNew()
-        While Waited.ElapsedMilliseconds < 4500
+        While Reader.ErrorNumber <> 163 And Waited.ElapsedMilliseconds < 20000
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         End While
         Assert.Equal(163, Reader.ErrorNumber)
+        ' The form's own timer ticks a few more times, and shows nothing of the refused run.
+        Waited.Restart()
+        While Waited.ElapsedMilliseconds < 1500
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
         Assert.False(ClassTimer.Enabled)
         Assert.Equal("", Main.RichTextBoxOutput.Text)
         Main.CheckBoxSchedule.Checked = False
