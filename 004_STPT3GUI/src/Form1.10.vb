@@ -419,7 +419,7 @@ Partial Public Class Form1
         Try
             ' This runs on every keystroke, so partially typed start times are stored while the
             ' user is still typing.
-            tmpFileReader.StartTimes = TextBoxStartTimes.Text
+            tmpFileReader.StartTimes = Join(TextBoxStartTimes.Lines, vbCrLf)
         Catch
             ErrNum = 199 'Not Yet Designed
             ErrorRoutine()

@@ -19,22 +19,22 @@ Partial Public Class Form1
             tmpFileReader.EndFlagRegex = CheckBoxEndFlagRegex.Checked
             tmpFileReader.EndFlag = TextBoxEndFlag.Text
             tmpFileReader.RetrieveSelection = CheckBoxRetrieveSelection.Checked
-            tmpFileReader.TextFilter = TextBoxTextFilter.Text
+            tmpFileReader.TextFilter = Join(TextBoxTextFilter.Lines, vbCrLf)
             tmpFileReader.ColumnFilter = TextBoxColumnFilter.Text
             tmpFileReader.RowFilter = TextBoxRowFilter.Text
             ' The list position is shifted down by one, so the first item stores -1 and no
             ' selection stores -2.
             tmpFileReader.SelectionInclude = ListBoxTypeOfSelection.SelectedIndex - 1
-            tmpFileReader.Notes = TextBoxNotes.Text
+            tmpFileReader.Notes = Join(TextBoxNotes.Lines, vbCrLf)
             tmpFileReader.GetNLines = TextBoxGetNLines.Text
             ' Val takes the leading number and gives 0 for text without one, so fields read this
             ' way never fail on bad input. For example, "12 lines" becomes 12.
             tmpFileReader.LinesRelativeToTextFlag = Val(TextBoxRelativeLines.Text)
             tmpFileReader.ReplaceEmptyValuesWithText = TextBoxReplaceEmptyvaluesWithtext.Text
-            tmpFileReader.EndOfData = TextBoxEndOfData.Text
+            tmpFileReader.EndOfData = Join(TextBoxEndOfData.Lines, vbCrLf)
             tmpFileReader.LookNextLine = CheckBoxLookNextLine.Checked
             tmpFileReader.GetNDataPoints = Val(TextBoxGetNDataPoints.Text)
-            tmpFileReader.WordDelimiter = TextBoxWordDelimiter.Text
+            tmpFileReader.WordDelimiter = Join(TextBoxWordDelimiter.Lines, vbCrLf)
             tmpFileReader.SpaceDelimited = CheckBoxSpaceDelimited.Checked
             tmpFileReader.SemicolonDelimited = CheckBoxSemicolonDelimited.Checked
             tmpFileReader.CommaDelimited = CheckBoxCommaDelimited.Checked
@@ -52,8 +52,8 @@ Partial Public Class Form1
             tmpFileReader.TextFlagRegex = CheckBoxTextFlagRegex.Checked
             tmpFileReader.TextFlagMatchCase = CheckBoxTextFlagMatchCase.Checked
             tmpFileReader.TextFlag = TextBoxTextFlag.Text
-            tmpFileReader.RowLabels = TextBoxRowLabels.Text
-            tmpFileReader.ColumnLabels = TextBoxColumnLabels.Text
+            tmpFileReader.RowLabels = Join(TextBoxRowLabels.Lines, vbCrLf)
+            tmpFileReader.ColumnLabels = Join(TextBoxColumnLabels.Lines, vbCrLf)
             ' A non-empty caption on the Other button wins over whichever button is checked. If no
             ' branch matches, SaveDataDelimiter keeps its previous value.
             If Not (RadioButtonSaveDataDelimiterOther.Text = "") Then
@@ -88,7 +88,7 @@ Partial Public Class Form1
             tmpFileReader.ResetColumnLabel = CheckBoxColumnLabelsReset.Checked
             tmpFileReader.UseVariableColumnLabel = CheckBoxColumnLabelUseVariable.Checked
             tmpFileReader.RepeatColumnLabel = CheckBoxColumnLabelRepeat.Checked
-            tmpFileReader.StartTimes = TextBoxStartTimes.Text
+            tmpFileReader.StartTimes = Join(TextBoxStartTimes.Lines, vbCrLf)
             ' This comes from FileSizeLimitForParsing rather than from a control.
             tmpFileReader.MaxFileSize = FileSizeLimitForParsing
             tmpFileReader.ParseAllFilesInDirectoryOption = CheckBoxParseAllFiles.Checked

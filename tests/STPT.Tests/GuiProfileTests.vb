@@ -32,6 +32,10 @@ Public Class GuiProfileTests
         Assert.Equal("", Main.TextBoxTextFlag.Text)
         Main.ComboBoxProfile.Text = "Second"
         Main.TextBoxTextFlag.Text = "beta"
+        ' Lines typed into a multi-line box under Mono end with LF alone.
+        Main.TextBoxWordDelimiter.Text = ";" & vbLf & "#"
+        Main.TextBoxColumnLabels.Text = "A" & vbLf & "B" & vbLf & "C"
+        Main.TextBoxStartTimes.Text = "1/2/2030 8:00:00 AM" & vbLf & "1/3/2030 9:00:00 AM"
         Raise(Main, "ToolStripButtonProfileAdd_Click")
         Main.ComboBoxProfile.Text = "First"
         Main.TextBoxTextFlag.Text = "not saved"
@@ -59,6 +63,11 @@ Public Class GuiProfileTests
         Raise(Reopened, "ToolStripButtonOpenDatabase_Click", ChooseFile(Database, "Open"))
         Assert.Equal({"Second"}, Reopened.ComboBoxProfile.Items.Cast(Of String)())
         Assert.Equal("beta edited", Reopened.TextBoxTextFlag.Text)
+        Dim Loaded As STPT_3_Assembly.clsFileReader = GetField(Reopened, "tmpFileReader")
+        Assert.Equal(";" & vbCrLf & "#", Loaded.WordDelimiter)
+        Assert.Equal("A" & vbCrLf & "B" & vbCrLf & "C", Loaded.ColumnLabels)
+        Assert.Equal("1/2/2030 8:00:00 AM" & vbCrLf & "1/3/2030 9:00:00 AM", Loaded.StartTimes)
+        Assert.DoesNotContain(vbLf, IO.File.ReadAllText(Database).Replace(vbCrLf, ""))
         Main.Close()
         Reopened.Close()
     End Sub
