@@ -19,6 +19,8 @@ Partial Public Class Form1
             PrintFile = RichTextBoxFileViewer
 
             If PrintDialog1.ShowDialog = DialogResult.OK Then
+                ' Mono's preview leaves its own controller on the document; this is the default.
+                PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New Printing.StandardPrintController)
                 PrintDocument1.Print()
 
             End If
@@ -53,6 +55,8 @@ Partial Public Class Form1
             PrintFile = New RichTextBoxEx
             PrintFile = RichTextBoxFileViewer
 
+            ' Mono's preview puts its controller on the document only in place of a plain one.
+            PrintDocument1.PrintController = New Printing.StandardPrintController
             If PrintPreviewDialog1.ShowDialog = DialogResult.OK Then
                 PrintDocument1.Print()
 

@@ -413,6 +413,8 @@ Partial Public Class Form1
             ' time.
             PrintFile = RichTextBoxOutput
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' Mono's preview leaves its own controller on the document; this is the default.
+                PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
                 PrintDocument1.Print()
             End If
         Catch
@@ -424,6 +426,8 @@ Partial Public Class Form1
         Try
             PrintFile = New RichTextBoxEx
             PrintFile = RichTextBoxOutput
+            ' Mono's preview puts its controller on the document only in place of a plain one.
+            PrintDocument1.PrintController = New StandardPrintController
             If PrintPreviewDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 PrintDocument1.Print()
             End If

@@ -91,4 +91,19 @@ Public Class GuiPrintTests
         Assert.True(Landscape > Portrait, Landscape & " landscape pages against " & Portrait)
         Main.Close()
     End Sub
+
+    <Fact>
+    Public Sub PrintAndPrintPreviewEachReachTheirOwnEndInEitherOrder()
+        Dim Main As Form1 = ViewLongText()
+        Main.RichTextBoxOutput.Text = "parsed" & vbLf & "output"
+        Dim Previewed As New List(Of Boolean)
+        AddHandler Main.PrintDocument1.EndPrint, Sub(Sender, E) Previewed.Add(Main.PrintDocument1.PrintController.IsPreview)
+        Raise(Main, "ToolStripButtonPrintPreview_Click", Click("Close"))
+        Raise(Main, "ToolStripButtonPrint_Click", Click("OK"))
+        Raise(Main, "ToolStripButtonPrintPreview_Click", Click("Close"))
+        Raise(Main, "ToolStripButtonOutputPrint_Click", Click("OK"))
+        Raise(Main, "ToolStripButtonOutputPrintPreview_Click", Click("Close"))
+        Assert.Equal({True, False, True, False, True}, Previewed)
+        Main.Close()
+    End Sub
 End Class
