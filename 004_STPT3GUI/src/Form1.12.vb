@@ -324,10 +324,11 @@ Partial Public Class Form1
     Private Sub TabPageHelp_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageHelp.Enter
         Help.ShowHelp(Me, "STPT_Users Manual.chm")
         ' The help page is never left selected. After opening the help file, this switches back to
-        ' the page recorded in prevTab. The old page's Leave event fires before this Enter event,
-        ' so prevTab already holds the page just left. The help page has no Leave handler, so
-        ' prevTab never points back to it.
-        OutputStructure.SelectTab(prevTab)
+        ' the page recorded in prevTab, once the switch to the help page is over: under Mono, a
+        ' switch made inside it leaves the page blank. The old page's Leave event fires before
+        ' this Enter event, so prevTab already holds the page just left. The help page has no
+        ' Leave handler, so prevTab never points back to it.
+        BeginInvoke(New MethodInvoker(Sub() OutputStructure.SelectTab(prevTab)))
 
     End Sub
 

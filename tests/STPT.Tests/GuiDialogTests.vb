@@ -86,6 +86,7 @@ Public Class GuiDialogTests
         Main.OutputStructure.SelectedTab = Main.TabPageHelp
         Application.DoEvents()
         Assert.Same(Main.TabPageOptions, Main.OutputStructure.SelectedTab)
+        Assert.True(Main.TabPageOptions.Visible, "the page left before shows again")
         For Waited As Integer = 1 To 50
             If IO.File.Exists(Log) Then Exit For
             Threading.Thread.Sleep(100)
