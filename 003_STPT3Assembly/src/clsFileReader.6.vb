@@ -495,6 +495,9 @@ Partial Public Class clsFileReader
             ' WriteAllText replaces the whole file, so the string must hold every profile, not
             ' just the changed one.
             File.WriteAllText(DatabaseName, EntireDatabaseContents)
+            ' The array is split from the written text as OpenDatabase splits it, so a later update
+            ' or delete on this reader works on the file's own lines.
+            EntireDatabaseContentsArray = Split(EntireDatabaseContents, vbCrLf)
 
             rtn = True
 

@@ -166,11 +166,12 @@ Partial Public Class clsFileReader
                 Exit Function
             ElseIf StartPos = -1 Then
                 ' The target is the last profile, so everything from its header to the end of the
-                ' file is dropped.
+                ' file is dropped, but for the file's last, empty line: the file then ends with a
+                ' blank line after the previous separator, as AddProfile ends it.
                 StartPos = EndPos
                 For Index = 0 To UBound(EntireDatabaseContentsArray)
                     'Copy everything to the first start
-                    If Index < EndPos Then
+                    If Index < EndPos Or Index = UBound(EntireDatabaseContentsArray) Then
                         ' NewIndex is a Short, so more than 32767 kept lines overflow and surface
                         ' as error 86.
                         ReDim Preserve TempArray(NewIndex)

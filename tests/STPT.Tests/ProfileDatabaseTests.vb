@@ -27,6 +27,16 @@ Public Class ProfileDatabaseTests
         Reader.ScheduleOn = False
     End Sub
 
+    ''' <summary>
+    ''' Opens the database with a new reader and checks that it finds nothing to repair.
+    ''' </summary>
+    Private Shared Sub AssertNextOpenChangesNothing(ByVal Database As String)
+        Dim Written As String = IO.File.ReadAllText(Database)
+        Assert.True(New clsFileReader().OpenDatabase(Database))
+        Assert.Equal(Written, IO.File.ReadAllText(Database))
+        Assert.False(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Database), "Copy of profiles.stp")))
+    End Sub
+
     <Fact>
     Public Sub EveryFieldOfAnAddedProfileLoadsBackFromTheReopenedDatabase()
         Dim Database As String = IO.Path.Combine(NewFolder(), "profiles.stp")
@@ -68,6 +78,7 @@ Public Class ProfileDatabaseTests
         Writer.LoadProfile("Two")
         Writer.TextFlag = "edited"
         Assert.True(Writer.UpdateProfile())
+        AssertNextOpenChangesNothing(Database)
 
         Dim Reader As New clsFileReader
         Reader.OpenDatabase(Database)
@@ -91,9 +102,11 @@ Public Class ProfileDatabaseTests
         Reopened.LoadProfile("Three")
         Assert.Equal("flag Three", Reopened.TextFlag)
         Assert.True(Reopened.UpdateProfile())
-        Dim Updated As String = IO.File.ReadAllText(Database)
-        Assert.True(New clsFileReader().OpenDatabase(Database))
-        Assert.Equal(Updated, IO.File.ReadAllText(Database))
+        Reopened.LoadProfile("One")
+        Assert.True(Reopened.UpdateProfile())
+        AssertNextOpenChangesNothing(Database)
+        Assert.True(Reopened.DeleteProfile("Three"))
+        AssertNextOpenChangesNothing(Database)
     End Sub
 
     <Fact>
