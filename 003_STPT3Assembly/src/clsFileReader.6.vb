@@ -18,8 +18,6 @@ Partial Public Class clsFileReader
 
     Public Function UpdateProfile(Optional ByVal CreateNewProfile As Boolean = False) As Boolean
 
-        ' The one extra slot holds the separator line that closes each profile.
-        Const ExtraParameters As Short = 1
         Dim i As Short
         Dim rtn As Boolean = False
         Dim ProfileStartPosition As Integer
@@ -404,25 +402,9 @@ Partial Public Class clsFileReader
                 ' The next match after the profile's own first line is where the following profile
                 ' starts; -1 means the current profile is the last one in the file.
                 ProfileStartPosition = Array.FindIndex(EntireDatabaseContentsArray, WordPosition + 1, AddressOf ProfileString)
-                If ProfileArrayPosition = -1 Then
-                    ' A profile that is not in the list is appended after the last existing entry.
-                    ProfileArrayPosition = UBound(EntireDatabaseContentsArray) + 1
-                    ' Grows the array by one slot per collected entry plus one for the separator.
-                    ' Example: 10 existing entries (UBound 9) and 80 collected entries (UBound 79)
-                    ' give UBound 9 + 79 + 2 = 90, with slots 10 to 89 for the entries and 90 for
-                    ' the separator.
-                    ReDim Preserve EntireDatabaseContentsArray(UBound(EntireDatabaseContentsArray) + UBound(CollectedProfileParameters) + 2)
-                Else
-                    ' An existing profile is rewritten from its own first line, so everything
-                    ' before that index is copied unchanged.
-                    ProfileArrayPosition = WordPosition
-
-                End If
-            Else
-                ProfileArrayPosition = 0
-                ' With no profiles yet, the array holds just the collected entries plus
-                ' ExtraParameters, the one slot the separator takes.
-                ReDim EntireDatabaseContentsArray(UBound(CollectedProfileParameters) + ExtraParameters)
+                ' An existing profile is rewritten from its own first line, so everything before
+                ' that index is copied unchanged.
+                If Not ProfileArrayPosition = -1 Then ProfileArrayPosition = WordPosition
             End If
 
 
@@ -430,15 +412,8 @@ Partial Public Class clsFileReader
             ' and the profile present, the next branch replaces it instead.
             If (ProfileExist = False And CreateNewProfile = True) = True Then
 
-                ' The file is written from this string, not from the array. The array is filled in
-                ' step below so that searches of it find the new profile.
+                ' The file is written from this string; the array is split from it after the write.
                 EntireDatabaseContents = EntireDatabaseContents & Join(CollectedProfileParameters, vbNewLine) & vbNewLine & Seperator & vbNewLine & vbNewLine
-                For i = 0 To UBound(CollectedProfileParameters)
-                    EntireDatabaseContentsArray.SetValue(CollectedProfileParameters(i), ProfileArrayPosition + i)
-                Next
-                ' After the loop, i equals UBound(CollectedProfileParameters) + 1, so the
-                ' separator lands in the last slot added above.
-                EntireDatabaseContentsArray.SetValue(Seperator, i + ProfileArrayPosition)
 
             ElseIf ProfileExist = True Then
 
