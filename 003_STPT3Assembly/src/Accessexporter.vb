@@ -90,8 +90,8 @@ Public Class AccessExporter
 
     ''' <summary>
     ''' Data must be nested two deep (a list of rows) or three deep (groups of rows); any other
-    ''' depth returns False before anything is written, but only after the database file has been
-    ''' created.
+    ''' depth returns False before anything is written or deleted, but only after the database
+    ''' file has been created.
     ''' </summary>
     Public Function Export(ByRef Data() As Array) As Boolean
         Dim DataType
@@ -103,8 +103,8 @@ Public Class AccessExporter
 
 
         ' Clearing happens before the columns are checked, so the old records go even if the
-        ' export then fails.
-        If _DeletePreviousRecords Then
+        ' export then fails; data of a depth that is not exported clears nothing.
+        If _DeletePreviousRecords And (DataType = 2 Or DataType = 3) Then
             If TableExists(_FileName, _TableName) Then
                 If Not DeleteAllRecords(_FileName, _TableName) Then Return False
             End If
@@ -325,6 +325,7 @@ Public Class AccessExporter
             ' Column names are matched without regard to case, while TableExists matches table
             ' names exactly.
             If (item.Name.ToLower = ColumnName.ToLower) Then
+                cnx.Close()
                 Return True
             End If
         Next
@@ -346,6 +347,7 @@ Public Class AccessExporter
         xCat.ActiveConnection = cnx
         For Each item As ADOX.Table In xCat.Tables
             If item.Name = TableName Then
+                cnx.Close()
                 Return True
             End If
         Next

@@ -167,7 +167,14 @@ Public Class DataExportUI
 
     Private Sub thGetSQLServerNames()
         Dim instance As Object = System.Data.Sql.SqlDataSourceEnumerator.Instance
-        _DataSources = DataSources(instance)
+        ' A failed search, such as a network error, ends with an empty list and its message in
+        ' LastError, so the finish event is still raised.
+        Try
+            _DataSources = DataSources(instance)
+        Catch ex As Exception
+            _LastError = ex.Message
+            _DataSources = New DataTable
+        End Try
 
         Dim dr As DataRow
         Dim ServerName As String = ""

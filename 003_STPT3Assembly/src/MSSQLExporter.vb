@@ -161,9 +161,10 @@ Public Class MSSQLExporter
 
         ' A separate open and close reports server or login errors before any table work starts.
         If Not TestServerConnection() Then Return False
-        ' One stamp is taken per call, so every row of this export gets the same Date. The '/' in
-        ' the format is replaced by the current culture's date separator.
-        _dateStamp = DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss")
+        ' One stamp is taken per call, so every row of this export gets the same Date. The
+        ' unseparated date, written without the culture's separators, reads the same under every
+        ' date order and language of the server.
+        _dateStamp = DateTime.Now.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
         Try
             _conn = New SqlConnection(_connectionString)
             _conn.Open()
@@ -274,7 +275,7 @@ Public Class MSSQLExporter
         values = "VALUES (" + table.ToString + ", '" + _dateStamp + "'"
         For i = 1 To data.Length
             query.sqlQuery += ",[Field" + i.ToString + "]"
-            values += ",@Column" + i.ToString
+            values += ",@column" + i.ToString
             p = New SqlParameter("@column" + i.ToString, data(i - 1).ToString)
             query.parameters.Add(p)
         Next
@@ -337,20 +338,20 @@ Public Class MSSQLExporter
             If hasRows Then
                 For i = 1 To _maxColumns
                     If Not ColumnExists("Field" + i.ToString) Then
-                        If _alterTable = False Then Return False
+                        If _alterTable = False Then _lastError = "Column Field" + i.ToString + " not found. Not altering table. <In TestTable>" : Return False
                         If Not AddColumn("Field" + i.ToString) Then Return False
                     End If
                 Next
                 If Not ColumnExists("Date") Then
-                    If _alterTable = False Then Return False
+                    If _alterTable = False Then _lastError = "Column Date not found. Not altering table. <In TestTable>" : Return False
                     If AddDateColumn() = False Then Return False
                 End If
                 If Not ColumnExists("TableColumn") Then
-                    If _alterTable = False Then Return False
+                    If _alterTable = False Then _lastError = "Column TableColumn not found. Not altering table. <In TestTable>" : Return False
                     If AddTableColumn() = False Then Return False
                 End If
                 If Not ColumnExists("ID") Then
-                    If _alterTable = False Then Return False
+                    If _alterTable = False Then _lastError = "Column ID not found. Not altering table. <In TestTable>" : Return False
                     If AddIDColumn() = False Then Return False
                 End If
             Else
@@ -425,6 +426,7 @@ Public Class MSSQLExporter
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
+            _lastError = ex.Message
             Return False
         End Try
         Return True
@@ -439,6 +441,7 @@ Public Class MSSQLExporter
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
+            _lastError = ex.Message
             Return False
         End Try
         Return True
@@ -453,6 +456,7 @@ Public Class MSSQLExporter
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
+            _lastError = ex.Message
             Return False
         End Try
         Return True
@@ -469,6 +473,7 @@ Public Class MSSQLExporter
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
+            _lastError = ex.Message
             Return False
         End Try
         Return True
@@ -483,7 +488,7 @@ Public Class MSSQLExporter
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            _lastError = "Cannot delete records. \n" + ex.Message
+            _lastError = "Cannot delete records. " + vbCrLf + ex.Message
             Return False
         End Try
         Return True

@@ -1,9 +1,10 @@
 Partial Public Class clsFileReader
 
     ''' <summary>
-    ''' Rebuilds each profile between a "Profile=" line and the next "______" line so it holds every
-    ''' expected field. The first existing line for each field is kept, and defaults are added for
-    ''' the rest. The file is rewritten only when the rebuilt lines differ from the original.
+    ''' Rebuilds each profile between a "Profile=" line and the next "______" line, or the end of the
+    ''' file, so it holds every expected field. The first existing line for each field is kept, and
+    ''' defaults are added for the rest. The file is rewritten only when the rebuilt lines differ
+    ''' from the original.
     ''' </summary>
     Private Sub RepairDatabase(ByVal DatabaseName As String)
         'repair the database incase it is corrupt
@@ -38,6 +39,8 @@ Partial Public Class clsFileReader
 
                 'find the index of the end of the profile.
                 j = FindTheIndexOfTextInStringArray(EntireDatabaseContentsArray, "______", StartProfile)
+                ' A profile with no separator after it runs to the end of the file.
+                If j = -1 Then j = UBound(EntireDatabaseContentsArray)
                 k = 0
 
                 '************Parse through EntireDatabaseContentsArray searching for each field name.  If the field name

@@ -278,8 +278,12 @@ Partial Public Class clsFileReader
                         End If
                     Loop
                 Else
+                    TS.Close()
                     Exit Function
                 End If
+            Else
+                ' Nothing is loaded from an empty name or a missing file.
+                Exit Function
             End If
 
             LoadParsedData = True
@@ -321,10 +325,10 @@ Partial Public Class clsFileReader
             For i = 1 To StringLength
 
                 If Flag = False Then
-                    NewPassword = NewPassword & Mid(MyLetters, r.Next(1, 26), 1)
+                    NewPassword = NewPassword & Mid(MyLetters, r.Next(1, 27), 1)
                     Flag = True
                 Else
-                    NewPassword = NewPassword & r.Next(0, 9)
+                    NewPassword = NewPassword & r.Next(0, 10)
                     Flag = False
                 End If
 

@@ -132,7 +132,7 @@ Partial Public Class clsFileReader
               cellArrayRange.Offset(i, j).Value = RegExResult(i)(j)
             Next j
           Else
-            cellArrayRange.Offset(i, j).Value = " "
+            cellArrayRange.Offset(i, 0).Value = " "
           End If
         ElseIf dimensions = 3 Then
           ' rowCount advances once per inner array, so the rows of every outer element stack with
@@ -143,7 +143,7 @@ Partial Public Class clsFileReader
                 cellArrayRange.Offset(rowCount, k).Value = RegExResult(i)(j)(k)
               Next k
             Else
-              cellArrayRange.Offset(rowCount, k).Value = ""
+              cellArrayRange.Offset(rowCount, 0).Value = ""
             End If
             rowCount = rowCount + 1
           Next j
@@ -226,7 +226,8 @@ Partial Public Class clsFileReader
           End If
         End If
 
-        WriteToDatabase = CreateRecord.Export(Result)
+        If IsNothing(RegExResult) Then RegExResult = Result
+        WriteToDatabase = CreateRecord.Export(RegExResult)
       End If
     Catch ex As ErrorChecking.MyException
       Throw ex

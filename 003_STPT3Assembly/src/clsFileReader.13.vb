@@ -174,8 +174,9 @@ Partial Public Class clsFileReader
 
     ''' <summary>
     ''' When the second character is a digit, the column is one letter. Otherwise it is two letters,
-    ''' first A-I and second A-V, which caps the column at IV. The rest must be numeric and at most
-    ''' 65536. For example, "IV65536" passes and "IW1" fails. Mixed-case pairs such as "Ab" fail.
+    ''' AA to HZ or IA to IV, which caps the column at IV. The rest must be numeric and at most
+    ''' 65536. For example, "AZ3" and "IV65536" pass, "IW1" and "A" fail. Mixed-case pairs such as
+    ''' "Ab" fail.
     ''' </summary>
     Private Function GetValidExcelRange(ByVal Instring As String) As Boolean
         If Instring = "" Then GetValidExcelRange = True : Exit Function
@@ -190,8 +191,8 @@ Partial Public Class clsFileReader
             GetValidExcelRange = (Left(Instring, 1) Like "[A-Z]" Or Left(Instring, 1) Like "[a-z]")
             TryNumber = Mid(Instring, 2, Len(Instring) - 1)
         Else
-            GetValidExcelRange = (Left(Instring, 2) Like "[a-i][a-v]" Or Left(Instring, 2) Like "[A-I][A-V]")
-            TryNumber = Mid(Instring, 3, Len(Instring) - 2)
+            GetValidExcelRange = (Left(Instring, 2) Like "[a-h][a-z]" Or Left(Instring, 2) Like "[A-H][A-Z]" Or Left(Instring, 2) Like "i[a-v]" Or Left(Instring, 2) Like "I[A-V]")
+            TryNumber = Mid(Instring, 3)
         End If
 
         If Not IsNumeric(TryNumber) Then GetValidExcelRange = False : Exit Function
@@ -275,8 +276,10 @@ Partial Public Class clsFileReader
         End Try
     End Function
 
+    ''' <summary>
+    ''' TimerProc is the timer's handler from the constructor on, so a restart adds no second one.
+    ''' </summary>
     Private Sub StartTimer()
-        AddHandler ClassTimer.Elapsed, AddressOf TimerProc
         ClassTimer.Enabled = True
         ClassTimer.Interval = 1000
     End Sub
@@ -311,12 +314,18 @@ Partial Public Class clsFileReader
                         ' to monthly.
                         Interval = DateInterval.Month
                     End If
-                    NextTime = DateAdd(Interval, ExecutedNumber, StartTime)
+                    ' The next start is StartTime plus as many intervals as have passed, so a
+                    ' start missed while the program was closed or a run was still working comes
+                    ' again at its next recurrence.
+                    NextTime = StartTime
+                    Do While DateDiff(DateInterval.Second, NextTime, CurrentTime) > 5
+                        NextTime = DateAdd(Interval, 1, NextTime)
+                    Loop
                     SecondsDiff = DateDiff(DateInterval.Second, NextTime, CurrentTime)
                     ' A start time fires when the clock is within 5 seconds either side of
-                    ' StartTime plus ExecutedNumber intervals. For example, a 09:00 hourly start
-                    ' with ExecutedNumber 2 fires between 10:59:55 and 11:00:05. Ticks come once a
-                    ' second, so the 10-second window always sees a tick.
+                    ' NextTime. For example, a 09:00 hourly start fires at 11:00 between 10:59:55
+                    ' and 11:00:05. Ticks come once a second, so the 10-second window always sees
+                    ' a tick.
                     If Math.Abs(SecondsDiff) <= 5 Then
                         ' The timer stops before the parse so that further ticks in the same
                         ' window cannot start a second run while this one is working.
@@ -328,10 +337,10 @@ Partial Public Class clsFileReader
                         Else
                             Parse()
                         End If
-                        ' Moving the counter on shifts the next match one interval later, so the
-                        ' window just used never matches again. The one counter is shared by every
-                        ' start time.
                         ExecutedNumber = ExecutedNumber + 1
+                        ' This start time moves on one interval, so the window just used never
+                        ' matches again; the other start times keep their own.
+                        StartingTimes(I) = CStr(DateAdd(Interval, 1, NextTime))
                         ' And binds tighter than Or, so ScheduleNoEnd restarts the timer whatever
                         ' the count, and ScheduleEndAfter restarts it only while fewer than
                         ' ScheduleEndAfterOcc runs have happened.

@@ -17,6 +17,7 @@ Partial Public Class clsFileReader
         Seperator = "__________________________________________________________"
         DefaultMaxFileSize = FileSizeLimitForParsing
         ClassTimer = New Timers.Timer
+        AddHandler ClassTimer.Elapsed, AddressOf TimerProc
         ' Key layouts: 8 + 6 + 4 characters for a registration key, 8 + 6 + 2 for a demo key.
         SNlength = 18
         DemoSNlength = 16

@@ -248,6 +248,10 @@ Partial Public Class clsFileReader
             Throw x
         Catch ex As Exception
             ErrNum = 42 : Throw New ErrorChecking.MyException(ErrNum)
+        Finally
+            ' After an error the file is freed here; closing it again after a finished scan does
+            ' no harm.
+            If Not IsNothing(m_ts) Then m_ts.Close()
         End Try
         Return Retval
     End Function
@@ -272,11 +276,11 @@ Partial Public Class clsFileReader
         End Set
     End Property
     ''' <summary>
-    ''' Each space-separated item is "n" for an exact occurrence or "a:b" for an inclusive range. A
-    ''' Nothing list accepts every occurrence.
+    ''' Each space-separated item is "n" for an exact occurrence, "a:b" for an inclusive range or
+    ''' "a:b:s" for every s-th occurrence from a to b. A Nothing list accepts every occurrence.
     ''' </summary>
     Private Function IsInRange(ByVal OccNumber As Long, ByVal ListOfOccurrences As String()) As Boolean
-        Dim i As Integer, ReturnValue As Boolean = False, Temp As Long, Temp2 As String() = Nothing
+        Dim i As Integer, ReturnValue As Boolean = False, Temp As Double, Temp2 As String() = Nothing
 
         Try
             If Not IsNothing(ListOfOccurrences) Then
@@ -288,7 +292,7 @@ Partial Public Class clsFileReader
                         If OccNumber >= Val(Temp2(0)) And OccNumber <= Val(Temp2(1)) Then ReturnValue = True : Exit For Else ReturnValue = False
                     ElseIf UBound(Temp2) = 2 Then
                         If OccNumber >= Val(Temp2(0)) And OccNumber <= Val(Temp2(1)) Then
-                            Temp = 1 + (OccNumber - Temp2(0)) / Temp2(1)
+                            Temp = 1 + (OccNumber - Temp2(0)) / Temp2(2)
                             If Math.Ceiling(Temp) = Temp Then ReturnValue = True : Exit For Else ReturnValue = False
                         Else
                             ReturnValue = False
@@ -301,12 +305,12 @@ Partial Public Class clsFileReader
             Else : ReturnValue = True : Return ReturnValue
             End If
 
-            ' ReachedMax is set when the occurrence equals the last value of the last item. For "1
-            ' 3:5" that is occurrence 5.
+            ' ReachedMax is set when the occurrence equals the end of the last item, the b of "a:b"
+            ' or "a:b:s". For "1 3:5" that is occurrence 5.
             ReachedMax = False
             If ReturnValue Then
                 Temp2 = Split(ListOfOccurrences(UBound(ListOfOccurrences)), ":")
-                If OccNumber = Temp2(UBound(Temp2)) Then ReachedMax = True
+                If OccNumber = Temp2(Math.Min(UBound(Temp2), 1)) Then ReachedMax = True
             End If
 
         Catch x As ErrorChecking.MyException
@@ -323,7 +327,7 @@ Partial Public Class clsFileReader
     ''' group "3" applies.
     ''' </summary>
     Private Function IsInRange2(ByVal OccNumber As Long, ByVal ListOfOccurrences As String()) As Boolean
-        Dim i As Integer, ReturnValue As Boolean = False, Temp As Long, StartNewGroupKey As String, _
+        Dim i As Integer, ReturnValue As Boolean = False, Temp As Double, StartNewGroupKey As String, _
             TextFlagGroups(0) As String, Temp2 As String() = Nothing
         Try
             If InStr(TextFlagOccurrence, ",") Then
@@ -343,7 +347,7 @@ Partial Public Class clsFileReader
                         If OccNumber >= Val(Temp2(0)) And OccNumber <= Val(Temp2(1)) Then ReturnValue = True : Exit For Else ReturnValue = False
                     ElseIf UBound(Temp2) = 2 Then
                         If OccNumber >= Val(Temp2(0)) And OccNumber <= Val(Temp2(1)) Then
-                            Temp = 1 + (OccNumber - Temp2(0)) / Temp2(1)
+                            Temp = 1 + (OccNumber - Temp2(0)) / Temp2(2)
                             If Math.Ceiling(Temp) = Temp Then ReturnValue = True : Exit For Else ReturnValue = False
                         Else
                             ReturnValue = False
@@ -362,9 +366,9 @@ Partial Public Class clsFileReader
             If ReturnValue Then
                 Temp2 = Split(ListOfOccurrences(UBound(ListOfOccurrences)), ":")
                 ' ReachedMax is set only in the last group, so earlier groups never end the scan.
-                If OccNumber = Temp2(UBound(Temp2)) And StartFlagCounterGroup = UBound(TextFlagGroups) Then ReachedMax = True
+                If OccNumber = Temp2(Math.Min(UBound(Temp2), 1)) And StartFlagCounterGroup = UBound(TextFlagGroups) Then ReachedMax = True
                 'match max occurrence, and increments StartFlagCounterGroup
-                If OccNumber = Temp2(UBound(Temp2)) Then StartFlagCounterGroup += 1
+                If OccNumber = Temp2(Math.Min(UBound(Temp2), 1)) Then StartFlagCounterGroup += 1
             End If
 
         Catch x As ErrorChecking.MyException
@@ -586,7 +590,7 @@ BypassIncrement:
 
                 If ColumnLabelON Or RowLabelON Then PutInLabels()
 
-                If TextFileName <> Nothing Or DataFileName <> Nothing And Not IsNothing(Result) Then
+                If (TextFileName <> Nothing Or DataFileName <> Nothing) And Not IsNothing(Result) Then
 
                     PrintResultsToTextFile(Result, TableRank, TextFileName, SaveDataDelimiter, StartFrom, _
                                            Increment, DataFileName)

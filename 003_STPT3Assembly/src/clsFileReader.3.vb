@@ -461,16 +461,16 @@ AfterLabels_S:
 
     End Sub
     ''' <summary>
-    ''' Turns each character into a \x escape of its Asc code in hex, for example "ab" gives
-    ''' "\x61\x62". Empty input returns Nothing.
+    ''' Turns each character into a \u escape of its four-digit hex code, for example "ab" gives
+    ''' "\u0061\u0062". Empty input returns Nothing.
     ''' </summary>
     Private Function Substitute(ByVal InputString As String) As String
         Dim S, I As Integer
         Dim ReturnString As String = Nothing
         Try
             For I = 1 To Len(InputString)
-                S = Asc(Mid$(InputString, I, 1))
-                ReturnString &= ("\x" & S.ToString("X"))
+                S = AscW(Mid$(InputString, I, 1))
+                ReturnString &= ("\u" & S.ToString("X4"))
             Next I
         Catch tmyexception As ErrorChecking.MyException
             Throw tmyexception

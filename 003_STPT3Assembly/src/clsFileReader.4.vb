@@ -176,8 +176,8 @@ Partial Public Class clsFileReader
                             RecordsReaded = 0
                         End If
 
-                        'QUALETRO 3.35.0 The SplitBArray may be empty (ex: the data delimiter * and the line is full of "*" contents)
-                        If Not (SplitBArray(0) = "" And UBound(SplitBArray) = 0) Then
+                        'QUALETRO 3.35.0 The SplitBArray may be empty (ex: the data delimiter * and the line is full of "*" contents, or every word is a skip word)
+                        If Not (Join(SplitBArray, "") = "" And UBound(SplitBArray) <= 0) Then
                             RecordsReaded = RecordsReaded + UBound(SplitBArray) + 1
                         ElseIf Not ParseToFile Then
                             LinesInFile(i) = -1
@@ -203,7 +203,7 @@ Partial Public Class clsFileReader
                             If RecordsReaded >= RealGTD Then
                                 ReDim Preserve SplitBArray(UBound(SplitBArray) - (RecordsReaded - RealGTD))
                                 Erase SplitBArray2
-                                ReDim SplitBArray2(1000)
+                                ReDim SplitBArray2(RecordsReaded)
                                 For i2 = 0 To UBound(TempArray, 1)
                                     For j2 = 0 To UBound(TempArray(i2), 1)
                                         SplitBArray2(arrCounter) = TempArray(i2)(j2)
@@ -300,6 +300,7 @@ NextRow:
                     Result = TempColumnArray
                 Else
 
+                    ReadText2.Close()
                     WriteText2.Close()
                     Result = Nothing
                 End If
@@ -387,8 +388,8 @@ NextRow:
 
                             If Not IsNothing(SplitBArray) Then
                                 RecordsReaded = RecordsReaded + UBound(SplitBArray) + 1
-                            ElseIf Not ParseToFile Then 'QUALETRO 3.45.1
-                                LinesInFile(CInt(CurrRow)) = -1
+                            Else 'QUALETRO 3.45.1
+                                If Not ParseToFile Then LinesInFile(CInt(CurrRow)) = -1
                                 CurrRow = CurrRow + 1
                                 GoTo NextRow2
                             End If
@@ -413,7 +414,7 @@ NextRow:
                                     ReDim Preserve SplitBArray(UBound(SplitBArray) - (RecordsReaded - RealGTD))
 
                                     Erase SplitBArray2
-                                    ReDim SplitBArray2(1000)
+                                    ReDim SplitBArray2(RecordsReaded)
                                     For i2 = 0 To UBound(TempArray, 1)
                                         For j2 = 0 To UBound(TempArray(i2), 1)
                                             SplitBArray2(arrCounter) = TempArray(i2)(j2)
@@ -548,7 +549,7 @@ NextRow2:
                 For i = 0 To UBound(Result)
                     For j = 0 To UBound(Result(i))
 
-                        ReDim TempTbl(UBound(Result(i)(j)))
+                        ReDim TempTbl(UBound(Result(i)(j)) + ColOff)
                         For i2 = 0 To UBound(Result(i)(j))
 
                             TempTbl(i2 + ColOff) = Result(i)(j)(i2)
@@ -603,6 +604,11 @@ NextRow2:
             ErrNum = 44
             Throw New MyException(ErrNum)
 
+        Finally
+            ' After an error the parse-to-file streams are freed here; closing them again after a
+            ' finished run does no harm.
+            If Not IsNothing(ReadText2) Then ReadText2.Close()
+            If Not IsNothing(WriteText2) Then WriteText2.Close()
         End Try
 
     End Function
@@ -667,6 +673,8 @@ NextRow2:
         Dim i2 As Integer
         EmptyElementAndColumnFilter = Nothing
         Try
+            ' A line whose words were all skipped stays Nothing, and the caller skips it.
+            If IsNothing(InputString) Then Exit Function
             Dim FilterAppliedString(UBound(InputString, 1)) As String
             If RS = True And Not IsNothing(CFA) Then
                 For i2 = 0 To UBound(InputString, 1)

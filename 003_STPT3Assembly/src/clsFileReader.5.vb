@@ -102,22 +102,21 @@ Partial Public Class clsFileReader
             For L = 1 To Counter
 
                 If Not (IsLetter) Then
-                    ' Next(1, 26) returns 1 to 25, so only letters A through Y are picked. Next(0,
-                    ' 9) below gives digits 0 through 8.
-                    TempFileBase = TempFileBase & Mid(CharacterString, Mydate.Next(1, 26), 1)
+                    ' Next(1, 27) returns 1 to 26, so letters A through Z are picked. Next(0, 10)
+                    ' below gives digits 0 through 9.
+                    TempFileBase = TempFileBase & Mid(CharacterString, Mydate.Next(1, 27), 1)
 
                     IsLetter = True
                 Else
-                    TempFileBase = TempFileBase & Mydate.Next(0, 9)
+                    TempFileBase = TempFileBase & Mydate.Next(0, 10)
                     IsLetter = False
                 End If
 
             Next L
 
-            ' DefaultTempDirectory is used here, not TempDirectory, and it is concatenated
-            ' directly, so it must end with a path separator.
-            PreProcessedTempFileName = DefaultTempDirectory & "Pre" & TempFileBase & ".txt"
-            PostProcessedTempFileName = DefaultTempDirectory & "Post" & TempFileBase & ".txt"
+            ' TempDirectory is DefaultTempDirectory until the caller sets another folder.
+            PreProcessedTempFileName = IO.Path.Combine(TempDirectory, "Pre" & TempFileBase & ".txt")
+            PostProcessedTempFileName = IO.Path.Combine(TempDirectory, "Post" & TempFileBase & ".txt")
 
         Catch ex As MyException
             Throw ex
@@ -357,6 +356,7 @@ OUTOFWHILE:
                                 ' When LinesInFile is full it grows by StartMax - 1 slots. With
                                 ' upper bound 99 and StartMax 100, the new upper bound is 198.
                                 ReDim Preserve LinesInFile(StartMax + UBound(LinesInFile) - 1)
+                                LinesInFile(IterationCounter) = CurrentLine
                             End If
                         End If
                         'else, do nothing
@@ -391,6 +391,10 @@ OUTOFWHILE:
         Catch
             ErrNum = 41
             Throw New MyException(ErrNum)
+        Finally
+            ' After an error the file is freed here; closing it again after a finished read does
+            ' no harm.
+            If Not IsNothing(m_ts) Then m_ts.Close()
         End Try
 
     End Function

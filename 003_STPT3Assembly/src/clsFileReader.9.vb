@@ -54,17 +54,15 @@ Partial Public Class clsFileReader
             If IsNothing(TheProfileName) Then
                 AddProfile = False
                 Exit Function
-            Else
-                ' Profile is set before the existence check, so it keeps the new name even when
-                ' error 17 is raised.
-                Profile = TheProfileName
             End If
             'Check if it already exists
             Exists = ProfileExists((TheProfileName))
             'If it does not exist, add a profile with default settings
             If Exists = False Or (Exists = True And OverWrite = True) Then
-                ' With OverWrite set, an existing profile is written over instead of being
-                ' rejected.
+                ' Profile takes the new name only here, so error 17 leaves the current profile
+                ' as it was. With OverWrite set, an existing profile is written over instead of
+                ' being rejected.
+                Profile = TheProfileName
                 UpdateProfile(True)
                 AddProfile = True
                 Exit Function
@@ -100,8 +98,8 @@ Partial Public Class clsFileReader
 
             'Was going to use system.filter, but some strings have vbcr in them so it breaks, this way works
             Profiles = Array.FindAll(EntireDatabaseContentsArray, AddressOf ProfileString)
-            ' If no line starts with "Profile=", FindAll gives an empty array, which is returned
-            ' as it is rather than as Nothing.
+            ' If no line starts with "Profile=", Nothing is returned, as for an empty database.
+            If UBound(Profiles) = -1 Then Exit Function
             For Index = 0 To UBound(Profiles)
                 ' Replace strips every "Profile=" in the line, not only the leading one.
                 Profiles(Index) = Replace(Profiles(Index), "Profile=", "")
@@ -146,6 +144,8 @@ Partial Public Class clsFileReader
 
             TotalProfiles = UBound(Profiles) + 1
             ProfileCountIndex = Array.IndexOf(Profiles, ProfileName)
+            ' A name that is not in the database deletes nothing.
+            If ProfileCountIndex = -1 Then Exit Function
             StartPos = -1
             EndPos = -1
             NewIndex = 0
@@ -296,7 +296,8 @@ Partial Public Class clsFileReader
             End If
             'No elseif here, we treat as one pass from leftmost to rightmost, specific case choice would be the clearer choice for a single if/else
             ProfileIndex = Array.IndexOf(Profiles, CurrentProfile)
-            If Not ProfileIndex = LBound(Profiles) Then
+            ' A current profile that is not listed (-1) has no previous one.
+            If ProfileIndex > LBound(Profiles) Then
                 LoadProfile(Profiles(ProfileIndex - 1))
                 ProfilePrevious = True
                 Exit Function

@@ -1059,6 +1059,11 @@ Partial Public Class clsFileReader
             ModuleCommon.ErrNum = 43
             GeneralException = New ErrorChecking.MyException(ModuleCommon.ErrNum)
             Throw GeneralException
+        Finally
+            ' After an error the files are freed here; closing them again after a finished read
+            ' does no harm.
+            If Not IsNothing(m_ts) Then m_ts.Close()
+            If Not IsNothing(ParseFileStream) Then ParseFileStream.Close()
         End Try
         Return ReturnText
     End Function

@@ -67,6 +67,23 @@ Public Class ExcelAndAccessTests
         Assert.Equal({"A1=1.0", "B1=2.0", "C1=3.0", "A2=4.0", "B2=5.0", "C2=6.0", "A3=7.0", "B3=8.0", "C3=9.0"}, SheetCells(Workbook, "Parsed"))
     End Sub
 
+    <Fact>
+    Public Sub ATopLeftCellUpToColumnIVIsAcceptedAndOneWithoutARowIsRefused()
+        Dim Workbook As String = IO.Path.Combine(NewFolder(), "placed.xlsx")
+        Dim Placed = Function(TopLeft As String) ParsingTests.LoadSampleProfile(NewFolder(), Sub(P)
+                                                                                                P.WriteToExcelFile = True
+                                                                                                P.WorkbookName = Workbook
+                                                                                                P.WorksheetName = "Parsed"
+                                                                                                P.ExcelAppend = False
+                                                                                                P.ArrayTopLeft = TopLeft
+                                                                                            End Sub)
+        RunAfterLicenceCheck(Placed("AZ3"))
+        Assert.Equal({"AZ3=1.0", "BA3=2.0", "BB3=3.0"}, SheetCells(Workbook, "Parsed").Take(3))
+        Dim Refused As clsFileReader = Placed("A")
+        Assert.Throws(Of ErrorChecking.MyException)(Sub() RunAfterLicenceCheck(Refused))
+        Assert.Equal("Invalid Excel Range input for ArrayTopLeft", Refused.ErrorDescription)
+    End Sub
+
     <Theory>
     <InlineData(clsFileReader.DatabaseType.MSAccess2007)>
     <InlineData(clsFileReader.DatabaseType.MSAccessEarlierThan2007)>
@@ -77,10 +94,12 @@ Public Class ExcelAndAccessTests
         Assert.True(Reader.WriteToDatabase(Database, "Parsed", Reader.AlterTable, Nothing))
         Assert.Equal({"Field1=a,Field2=b,Field3=,Table=", "Field1=c,Field2=d,Field3=e,Table=", "Field1=a,Field2=b,Field3=,Table=", "Field1=c,Field2=d,Field3=e,Table="}, TableRows(Database, "Parsed"))
         Reader.DatabaseAppend = False
-        Reader.Result = Tables
-        Reader.TableRank = 3
-        Assert.True(Reader.WriteToDatabase(Database, "Parsed", Reader.AlterTable, Nothing))
-        Assert.Equal({"Field1=t1,Field2=,Field3=,Table=0", "Field1=t2a,Field2=t2b,Field3=,Table=1", "Field1=t2c,Field2=,Field3=,Table=1"}, TableRows(Database, "Parsed"))
+        Assert.True(Reader.WriteToDatabase(Database, "Parsed", Reader.AlterTable, Tables))
+        Dim Replaced As String() = {"Field1=t1,Field2=,Field3=,Table=0", "Field1=t2a,Field2=t2b,Field3=,Table=1", "Field1=t2c,Field2=,Field3=,Table=1"}
+        Assert.Equal(Replaced, TableRows(Database, "Parsed"))
+        ' Data that cannot be exported replaces nothing.
+        Assert.False(Reader.WriteToDatabase(Database, "Parsed", Reader.AlterTable, New String()() {}))
+        Assert.Equal(Replaced, TableRows(Database, "Parsed"))
     End Sub
 
     <Theory>

@@ -81,4 +81,39 @@ Public Class ExecutionControlTests
         Reader.ScheduleOn = False
         Assert.False(Timer.Enabled)
     End Sub
+
+    ''' <summary>
+    ''' A run always stops at the licence check, and the timer with it, so the timer's procedure is
+    ''' called here directly, at a time when the start time under test is due: it then runs the
+    ''' profile, which refuses with error 163.
+    ''' </summary>
+    <Fact>
+    Public Sub EachStartTimeRecursOnItsOwnAndAMissedOneComesAtItsNextRecurrence()
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.RecourrenceHourly = True)
+        Dim Executed As Integer = ExecutedNumber
+        Try
+            ' Started an hour late: the start time is taken at its next recurrence, now.
+            Reader.StartTimes = Now.AddHours(-1).ToString()
+            ExecutedNumber = 0
+            ErrNum = 0
+            Assert.Throws(Of ErrorChecking.MyException)(Sub() Invoke(Reader, "TimerProc"))
+            Assert.Equal(163, Reader.ErrorNumber)
+            ' Daily, after the first start time has run: the second one is still due today.
+            Reader.RecourrenceHourly = False
+            Reader.RecourrenceDaily = True
+            Reader.StartTimes = Now.AddHours(-2).ToString() & vbCrLf & Now.ToString()
+            ExecutedNumber = 1
+            ErrNum = 0
+            Assert.Throws(Of ErrorChecking.MyException)(Sub() Invoke(Reader, "TimerProc"))
+            Assert.Equal(163, Reader.ErrorNumber)
+        Finally
+            ExecutedNumber = Executed
+        End Try
+        ' Turning the schedule on twice leaves one handler on the timer.
+        Dim Timer As Timers.Timer = GetField(Reader, "ClassTimer")
+        Reader.ScheduleOn = True
+        Reader.ScheduleOn = True
+        Assert.Single(CType(GetField(Timer, "onIntervalElapsed"), [Delegate]).GetInvocationList())
+        Reader.ScheduleOn = False
+    End Sub
 End Class

@@ -40,21 +40,25 @@ Public Class OutputTests
         Assert.Equal(3, Loaded.TableRank)
         Assert.Equal(Tables.Result, Loaded.Result)
         Assert.False(Loaded.LoadParsedData(IO.Path.Combine(Folder, "rows.txt")))
+        Assert.False(Loaded.LoadParsedData(IO.Path.Combine(Folder, "missing.prd")))
     End Sub
 
     <Fact>
     Public Sub ParseToFileWritesTheRowsWithItsDelimitersInsteadOfAResult()
         Dim Folder As String = NewFolder()
-        Dim Reader As clsFileReader = Parsed(Folder, Sub(P)
-                                                         P.ParseToFile = True
-                                                         P.ParseToFileFileName = IO.Path.Combine(Folder, "rows.csv")
-                                                         P.ParseToFileDataDelimiter = ","
-                                                         P.RetrieveSelection = True
-                                                         P.SelectionInclude = False
-                                                         P.RowFilter = "2"
-                                                     End Sub)
+        Dim Reader As clsFileReader = ParsingTests.LoadSampleProfile(Folder, Sub(P)
+                                                                                 P.ParseToFile = True
+                                                                                 P.ParseToFileFileName = IO.Path.Combine(Folder, "rows.csv")
+                                                                                 P.ParseToFileDataDelimiter = ","
+                                                                                 P.RetrieveSelection = True
+                                                                                 P.SelectionInclude = False
+                                                                                 P.RowFilter = "2"
+                                                                             End Sub)
+        Reader.TempDirectory = Folder
+        RunAfterLicenceCheck(Reader)
         ' Row filters are not applied to parse to file.
         Assert.Null(Reader.Result)
+        Assert.Equal(Folder, IO.Path.GetDirectoryName(Reader.PreProcessedTempFileName))
         Assert.Equal({"1.0,2.0,3.0", "4.0,5.0,6.0", "7.0,8.0,9.0"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "rows.csv")))
         Parsed(Folder, Sub(P)
                            P.Mode = clsFileReader.ParseMode.Table
@@ -75,6 +79,13 @@ Public Class OutputTests
                                                           End Sub)
         Assert.Equal({({"Section", "A"}), ({"Temp", "Press", "Flow"}), ({"7.0", "8.0", "9.0"})}, Reader.Result)
         Assert.Equal({2, 3, 9}, Reader.ParsedLinesInFile)
+        Dim Folder As String = NewFolder()
+        Dim LongText As clsFileReader = Parsed(Folder, Sub(P)
+                                                           P.FileName = WriteLines(Folder, "long.txt", Enumerable.Range(1, 150).Select(Function(N) "line " & N).ToArray())
+                                                           P.AbsoluteLineNumbersOn = True
+                                                           P.AbsoluteLinenumbers = "1:150"
+                                                       End Sub)
+        Assert.Equal(Enumerable.Range(1, 150).ToArray(), LongText.ParsedLinesInFile)
         Dim Refused As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.AbsoluteLinenumbers = "2:x")
         Assert.Throws(Of ErrorChecking.MyException)(Sub() RunAfterLicenceCheck(Refused))
         Assert.Equal("Invalid input for AbsoluteLineNumbers", Refused.ErrorDescription)
@@ -121,6 +132,30 @@ Public Class OutputTests
         Dim Refused As clsFileReader = ParsingTests.LoadSampleProfile(NewFolder(), Sub(P) P.ReOrderRowElements = "3 one")
         Assert.Throws(Of ErrorChecking.MyException)(Sub() RunAfterLicenceCheck(Refused))
         Assert.Equal(201, Refused.ErrorNumber)
+    End Sub
+
+    <Fact>
+    Public Sub ALineOfSkipWordsOnlyIsLeftOutOfARecordInRowsTablesAndParseToFile()
+        Dim Folder As String = NewFolder()
+        Dim Skipped = Function(Setup As Action(Of clsFileReader)) Parsed(Folder, Sub(P)
+                                                                                      P.FileName = WriteLines(Folder, "skipped.txt", "Section", "x", "1 2 3", "")
+                                                                                      P.LinesRelativeToTextFlag = 1
+                                                                                      P.GetNDataPoints = 2
+                                                                                      P.LookNextLine = True
+                                                                                      P.SkipWords = "1"
+                                                                                      Setup(P)
+                                                                                  End Sub)
+        Dim Rows As clsFileReader = Skipped(Sub(P) P.Mode = clsFileReader.ParseMode.Text)
+        Assert.Equal({({"2", "3"})}, Rows.Result)
+        Assert.Equal({3}, Rows.ParsedLinesInFile)
+        Assert.Equal({({({"2", "3"})})}, Skipped(Sub(P) P.Mode = clsFileReader.ParseMode.Table).Result)
+        Skipped(Sub(P)
+                    P.Mode = clsFileReader.ParseMode.Table
+                    P.ParseToFile = True
+                    P.ParseToFileFileName = IO.Path.Combine(Folder, "skipped.csv")
+                    P.ParseToFileDataDelimiter = ","
+                End Sub)
+        Assert.Equal({"2,3"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "skipped.csv")))
     End Sub
 
     <Fact>

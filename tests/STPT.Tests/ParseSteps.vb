@@ -59,7 +59,7 @@ Public Module ParseSteps
                 If Reader.RemoveLeadingAndTrailingSpaces And Not IsNothing(Reader.Result) Then Invoke(Reader, "RemoveAllLeadingAndTrailingSpaces")
                 If Reader.RetrieveSelection And Reader.ReOrderRowElements <> Nothing And Not IsNothing(Reader.Result) Then Invoke(Reader, "Reorder")
                 If Reader.ColumnLabelON Or Reader.RowLabelON Then Invoke(Reader, "PutInLabels")
-                If Reader.TextFileName <> Nothing Or Reader.DataFileName <> Nothing And Not IsNothing(Reader.Result) Then
+                If (Reader.TextFileName <> Nothing Or Reader.DataFileName <> Nothing) And Not IsNothing(Reader.Result) Then
                     Invoke(Reader, "PrintResultsToTextFile", Reader.Result, Reader.TableRank, Reader.TextFileName, Reader.SaveDataDelimiter,
                            CLng(Reader.StartFrom), CLng(Reader.Increment), Reader.DataFileName)
                 End If

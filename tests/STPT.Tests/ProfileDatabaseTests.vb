@@ -91,7 +91,11 @@ Public Class ProfileDatabaseTests
         Assert.False(Reader.ProfilePrevious())
         Assert.True(Reader.ProfileNext())
         Assert.Equal("Two", Reader.Profile)
+        Dim BeforeDelete As String = IO.File.ReadAllText(Database)
+        Assert.False(Reader.DeleteProfile("Missing"))
+        Assert.Equal(BeforeDelete, IO.File.ReadAllText(Database))
         Assert.True(Reader.DeleteProfile("Two"))
+        Assert.False(Reader.ProfilePrevious())
         Assert.Throws(Of ErrorChecking.MyException)(Function() Reader.LoadProfile("Two"))
         Assert.Equal(16, Reader.ErrorNumber)
 
@@ -127,6 +131,14 @@ Public Class ProfileDatabaseTests
         Assert.True(Reader.LoadProfile("Second"))
         Assert.Equal("3:4", Reader.AbsoluteLinenumbers)
         Assert.Equal(0, Reader.GetNDataPoints)
+
+        ' The last profile has lost its separator line.
+        Dim Unended As String = WriteLines(Folder, "unended.stp", "Profile=First", "TextFlag=ONE", "______", "", "Profile=Last", "TextFlag=TWO")
+        Reader = New clsFileReader
+        Assert.True(Reader.OpenDatabase(Unended))
+        Assert.Equal({"First", "Last"}, Reader.ListProfiles())
+        Assert.True(Reader.LoadProfile("Last"))
+        Assert.Equal("TWO", Reader.TextFlag)
     End Sub
 
     <Fact>

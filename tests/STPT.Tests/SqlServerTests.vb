@@ -47,7 +47,8 @@ Public Class SqlServerTests
     End Function
 
     ''' <summary>
-    ''' The table read back with SELECT *, one "name=value" list per row, with ID and Date left out.
+    ''' The table read back with SELECT *, one "name=value" list per row, with ID and Date left out;
+    ''' each Date must be the unseparated date and time that SQL Server reads alike in every language.
     ''' </summary>
     Private Function TableRows(ByVal Table As String) As String()
         Using Connection As New SqlConnection("Server=" & StandIn.Server & ";Database=results;User Id=" & SqlServerStandIn.User & ";Password=" & SqlServerStandIn.Password)
@@ -55,7 +56,8 @@ Public Class SqlServerTests
             Using Rows As SqlDataReader = New SqlCommand("SELECT * FROM [dbo].[" & Table & "]", Connection).ExecuteReader()
                 Dim Found As New List(Of String)
                 While Rows.Read()
-                    Assert.False(Rows.IsDBNull(Rows.GetOrdinal("Date")))
+                    Dim Stamp As Date
+                    Assert.True(Date.TryParseExact(Rows.GetString(Rows.GetOrdinal("Date")), "yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, Stamp), Rows.GetString(Rows.GetOrdinal("Date")))
                     Found.Add(String.Join(",", Enumerable.Range(0, Rows.FieldCount).Where(Function(I) Rows.GetName(I) <> "Date" And Rows.GetName(I) <> "ID").
                         Select(Function(I) Rows.GetName(I) & "=" & If(Rows.IsDBNull(I), "", Rows.GetString(I)))))
                 End While
@@ -70,7 +72,13 @@ Public Class SqlServerTests
         Dim Export As clsFileReader = Reader(Table)
         Export.Result = New String()() {New String() {"a", "b"}, New String() {"c", "d", "e"}}
         Export.TableRank = 2
-        Assert.True(Export.WriteToDatabase("results", Table, Export.AlterTable, Nothing))
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fi-FI")
+        Try
+            Assert.True(Export.WriteToDatabase("results", Table, Export.AlterTable, Nothing))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
         Assert.True(Export.WriteToDatabase("results", Table, Export.AlterTable, Nothing))
         Assert.Equal({"TableColumn=,Field1=a,Field2=b,Field3=", "TableColumn=,Field1=c,Field2=d,Field3=e", "TableColumn=,Field1=a,Field2=b,Field3=", "TableColumn=,Field1=c,Field2=d,Field3=e"}, TableRows(Table))
         Export.DatabaseAppend = False
