@@ -62,6 +62,7 @@ Partial Public Class Form1
 
             End If
         Catch myErr As ErrorChecking.MyException
+            ErrorRoutine()
         Catch
             ErrNum = 177 'PrintPreview Error
             ErrorRoutine()
@@ -379,14 +380,16 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Failures in FormTimerProc are reported, but Timer1 stays enabled, so ticks continue after
-    ''' the dialog closes.
+    ''' Failures in FormTimerProc are reported. Timer1 pauses while the error dialog is open, so no
+    ''' tick opens it a second time, and ticks continue after the dialog closes.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
             FormTimerProc()
         Catch
+            Timer1.Stop()
             ErrorRoutine()
+            Timer1.Start()
         End Try
     End Sub
 
@@ -432,13 +435,14 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Copies the form fields into tmpFileReader2, then replaces it with tmpFileReader.Clone and
-    ''' compares the two. It also sets DBName from TextBoxDatabase as a side effect.
+    ''' Copies the form fields into tmpFileReader2, a clone of tmpFileReader, and compares the two
+    ''' property by property. It also sets DBName from TextBoxDatabase as a side effect.
     ''' </summary>
     Private Function OneOrMoreEntriesHaveChanged() As Boolean
         Dim Temp As Boolean = False
 
         Try
+            tmpFileReader2 = tmpFileReader.Clone
             tmpFileReader2.Profile = ComboBoxProfile.Text
             DBName = TextBoxDatabase.Text
             tmpFileReader2.FileName = TextBoxFileName.Text
@@ -448,24 +452,24 @@ Partial Public Class Form1
             tmpFileReader2.EndFlagRegex = CheckBoxEndFlagRegex.Checked
             tmpFileReader2.EndFlag = TextBoxEndFlag.Text
             tmpFileReader2.RetrieveSelection = CheckBoxRetrieveSelection.Checked
-            tmpFileReader2.TextFilter = TextBoxTextFilter.Text
+            tmpFileReader2.TextFilter = Join(TextBoxTextFilter.Lines, vbCrLf)
             tmpFileReader2.ColumnFilter = TextBoxColumnFilter.Text
             tmpFileReader2.RowFilter = TextBoxRowFilter.Text
             ' SelectionInclude is False only for list index 1, since CBool(1 - 1) is False. Index
             ' 0 gives -1 and index 2 gives 1, both True, and no selection (-1) gives -2, which is
             ' also True.
             tmpFileReader2.SelectionInclude = CBool(ListBoxTypeOfSelection.SelectedIndex - 1)
-            tmpFileReader2.Notes = TextBoxNotes.Text
+            tmpFileReader2.Notes = Join(TextBoxNotes.Lines, vbCrLf)
             tmpFileReader2.GetNLines = TextBoxGetNLines.Text
             ' Val reads only the leading number and ignores the rest: "12abc" gives 12, and "" or
             ' "abc" gives 0. CInt then rounds half to even, so "2.5" becomes 2. Values beyond the
             ' Integer range throw an OverflowException.
             tmpFileReader2.LinesRelativeToTextFlag = CInt(Val(TextBoxRelativeLines.Text))
             tmpFileReader2.ReplaceEmptyValuesWithText = TextBoxReplaceEmptyvaluesWithtext.Text
-            tmpFileReader2.EndOfData = TextBoxEndOfData.Text
+            tmpFileReader2.EndOfData = Join(TextBoxEndOfData.Lines, vbCrLf)
             tmpFileReader2.LookNextLine = CheckBoxLookNextLine.Checked
             tmpFileReader2.GetNDataPoints = CInt(Val(TextBoxGetNDataPoints.Text))
-            tmpFileReader2.WordDelimiter = TextBoxWordDelimiter.Text
+            tmpFileReader2.WordDelimiter = Join(TextBoxWordDelimiter.Lines, vbCrLf)
             tmpFileReader2.SpaceDelimited = CheckBoxSpaceDelimited.Checked
             tmpFileReader2.SemicolonDelimited = CheckBoxSemicolonDelimited.Checked
             tmpFileReader2.CommaDelimited = CheckBoxCommaDelimited.Checked
@@ -484,8 +488,8 @@ Partial Public Class Form1
             tmpFileReader2.TextFlagRegex = CheckBoxTextFlagRegex.Checked
             tmpFileReader2.TextFlagMatchCase = CheckBoxTextFlagMatchCase.Checked
             tmpFileReader2.TextFlag = TextBoxTextFlag.Text
-            tmpFileReader2.RowLabels = TextBoxRowLabels.Text
-            tmpFileReader2.ColumnLabels = TextBoxColumnLabels.Text
+            tmpFileReader2.RowLabels = Join(TextBoxRowLabels.Lines, vbCrLf)
+            tmpFileReader2.ColumnLabels = Join(TextBoxColumnLabels.Lines, vbCrLf)
 
             ' A non-empty Other text wins even when another radio button is the checked one. If
             ' the text is empty and no button is checked, SaveDataDelimiter keeps whatever value
@@ -520,7 +524,7 @@ Partial Public Class Form1
             tmpFileReader2.ResetColumnLabel = CheckBoxColumnLabelsReset.Checked
             tmpFileReader2.UseVariableColumnLabel = CheckBoxColumnLabelUseVariable.Checked
             tmpFileReader2.RepeatColumnLabel = CheckBoxColumnLabelRepeat.Checked
-            tmpFileReader2.StartTimes = TextBoxStartTimes.Text
+            tmpFileReader2.StartTimes = Join(TextBoxStartTimes.Lines, vbCrLf)
             tmpFileReader2.MaxFileSize = FileSizeLimitForParsing
             tmpFileReader2.ParseAllFilesInDirectoryOption = CheckBoxParseAllFiles.Checked
             tmpFileReader2.ParseAllFilesFolderName = TextBoxParseAllFilesFolderName.Text
@@ -530,8 +534,8 @@ Partial Public Class Form1
             tmpFileReader2.ParseAllFilesRedirFolderName = TextBoxParseAllFilesRedirFolderName.Text
             tmpFileReader2.ParseAllFilesInDirectoryOverwrite = CheckBoxPostParseOverWrite.Checked
 
-            tmpFileReader2.ProfilesInBatchFile = Replace(TextBoxProfilesInBatchFile.Text, vbLf, vbCrLf)
-            tmpFileReader2.InsertionPoints = Replace(TextBoxInsertionPoints.Text, vbLf, vbCrLf)
+            tmpFileReader2.ProfilesInBatchFile = Join(TextBoxProfilesInBatchFile.Lines, vbCrLf)
+            tmpFileReader2.InsertionPoints = Join(TextBoxInsertionPoints.Lines, vbCrLf)
 
             tmpFileReader2.WordDelimiterRegex = CheckBoxWordDelimiterRegex.Checked
             tmpFileReader2.EndOfDataRegex = CheckBoxEndOfDataRegex.Checked
@@ -594,20 +598,19 @@ Partial Public Class Form1
             tmpFileReader2.ReOrderRowElements = TextBoxReorder.Text
             tmpFileReader2.RemoveLeadingAndTrailingSpaces = CheckBoxRemoveLeadingAndTrailingSpaces.Checked
 
-            tmpFileReader2 = tmpFileReader.Clone
-
             Dim test As Boolean = tmpFileReader.Equals(tmpFileReader2)
 
             test = System.Object.ReferenceEquals(tmpFileReader2, tmpFileReader)
 
             test = (tmpFileReader2 Is tmpFileReader)
 
-            ' Object.Equals returns True for the same reference or for two Nothing values, and
-            ' otherwise calls the instance Equals. The result is True only when the two readers
-            ' are reported as different.
-            If Object.Equals(tmpFileReader2, tmpFileReader) = False Then
-                Temp = True
-            End If
+            ' The result is True when any setting of the form differs from the loaded one. As in
+            ' VB's string comparison, a setting never made (Nothing) equals an empty one.
+            For Each Setting As Reflection.PropertyInfo In GetType(clsFileReader).GetProperties()
+                If Setting.CanRead And Setting.CanWrite AndAlso Not Object.Equals(If(Setting.GetValue(tmpFileReader2, Nothing), ""), If(Setting.GetValue(tmpFileReader, Nothing), "")) Then
+                    Temp = True
+                End If
+            Next
         Catch myErr As ErrorChecking.MyException
             ' A MyException passes up unchanged. Any other failure is wrapped as code 104, so
             ' callers only ever catch MyException.
@@ -623,56 +626,54 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Both paths must name existing files, or FileMode.Open throws. This FileStream overload
-    ''' requests read and write access to each file.
+    ''' Both paths must name existing files, or FileMode.Open throws. Each file is opened for
+    ''' reading only, and both are closed however the comparison ends.
     ''' </summary>
     Private Function CompareFiles(ByVal filePathOne As String, ByVal filePathTwo As String) As Boolean
-        Dim fs1 As New System.IO.FileStream(filePathOne, IO.FileMode.Open)
-        Dim fs2 As New System.IO.FileStream(filePathTwo, IO.FileMode.Open)
+        Using fs1 As New System.IO.FileStream(filePathOne, IO.FileMode.Open, IO.FileAccess.Read), fs2 As New System.IO.FileStream(filePathTwo, IO.FileMode.Open, IO.FileAccess.Read)
 
-        ' Check the file sizes. If they are not the same, the files 
-        ' are not the same.
-        If fs1.Length <> fs2.Length Then
-            ' Close the file
+            ' Check the file sizes. If they are not the same, the files 
+            ' are not the same.
+            If fs1.Length <> fs2.Length Then
+                ' Close the file
+                fs1.Close()
+                fs2.Close()
+
+                ' Return false to indicate files are different
+                Return False
+            End If
+
+            Dim file1byte As Integer
+            Dim file2byte As Integer
+            Dim Temp As Boolean
+
+            Temp = True
+
+            ' Read and compare a byte from each file until either a
+            ' non-matching set of bytes is found or until the end of
+            ' file1 is reached.
+            Do
+                ' Read one byte from each file.
+                file1byte = fs1.ReadByte()
+                file2byte = fs2.ReadByte()
+                ' ReadByte returns -1 at end of file. Because the lengths are equal, both streams
+                ' reach -1 on the same read: two 3-byte files take 4 reads each, the last pair both
+                ' -1.
+                If file1byte <> file2byte Then
+                    Temp = False
+                    Exit Do
+                End If
+            Loop Until file1byte = -1
+
+
+            ' Close the files.
             fs1.Close()
             fs2.Close()
 
-            ' Return false to indicate files are different
-            Return False
-        End If
+            ' Return the result of the comparison.
 
-        Dim file1byte As Integer
-        Dim file2byte As Integer
-        Dim Temp As Boolean
-
-        Temp = True
-
-        ' Read and compare a byte from each file until either a
-        ' non-matching set of bytes is found or until the end of
-        ' file1 is reached.
-        Do
-            ' Read one byte from each file.
-            file1byte = fs1.ReadByte()
-            file2byte = fs2.ReadByte()
-            ' ReadByte returns -1 at end of file. Because the lengths are equal, both streams
-            ' reach -1 on the same read: two 3-byte files take 4 reads each, the last pair both
-            ' -1.
-            If file1byte <> file2byte Then
-                Temp = False
-                Exit Do
-            End If
-        Loop Until file1byte = -1
-
-
-        ' Close the files.
-        fs1.Close()
-        fs2.Close()
-
-        ' Return the result of the comparison.
-
-        Return Temp
-
-
+            Return Temp
+        End Using
 
     End Function
 #End Region

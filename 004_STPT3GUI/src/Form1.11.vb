@@ -305,7 +305,7 @@ Partial Public Class Form1
             ' Display
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK And SaveFileDialog1.FileName.Length > 0 Then
                 strFilename = SaveFileDialog1.FileName
-                RichTextBoxOutput.SaveFile(strFilename, RichTextBoxStreamType.UnicodePlainText)
+                RichTextBoxOutput.SaveFile(strFilename, RichTextBoxStreamType.RichText)
             End If
 
         Catch myException As ErrorChecking.MyException

@@ -126,6 +126,9 @@ Partial Public Class Form1
             fontstream.Close()
 
         Catch eX As Exception
+            ' Options that could not be written are reported, not dropped.
+            ErrNum = 199 'Not Yet Designed
+            ErrorRoutine()
         End Try
     End Sub
 
@@ -168,6 +171,9 @@ Partial Public Class Form1
             DisplayResultsInOutputStructureWindow = Me.CheckBoxDisplayResultsInOutputStructureWindow.Checked
 
         Catch
+            ' A size that is not a number is reported, not dropped.
+            ErrNum = 199 'Not Yet Designed
+            ErrorRoutine()
         End Try
 
     End Sub
@@ -378,9 +384,10 @@ Partial Public Class Form1
 
             Dim i As Integer
 
+            ' The list is filled anew each time this type is chosen.
+            Me.ComboBoxServerName.Items.Clear()
             For i = 0 To tmpDT.Rows.Count - 1
-                ' Each server's name is taken from the first column of its row. Names are added to
-                ' whatever the combo box already holds.
+                ' Each server's name is taken from the first column of its row.
                 Me.ComboBoxServerName.Items.Add(tmpDT.Rows(i).ItemArray(0))
             Next
 

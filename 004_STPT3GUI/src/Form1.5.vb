@@ -41,6 +41,7 @@ Partial Public Class Form1
                 ListBoxTypeOfSelection.SelectedIndex = (tmpFileReader.SelectionInclude = True) + 1
             Else
                 TextBoxTextFilter.Enabled = False
+                TextBoxTextFilter.Text = tmpFileReader.TextFilter
                 TextBoxColumnFilter.Enabled = False
                 TextBoxColumnFilter.Text = tmpFileReader.ColumnFilter
                 TextBoxRowFilter.Text = tmpFileReader.RowFilter
@@ -90,8 +91,9 @@ Partial Public Class Form1
             CheckBoxColumnLabelUseVariable.Checked = tmpFileReader.UseVariableColumnLabel
             CheckBoxColumnLabelRepeat.Checked = tmpFileReader.RepeatColumnLabel
             ' The four standard delimiters select their own option. Any other string is placed in
-            ' the caption of the Other option, so a custom delimiter can still be seen on the
-            ' form.
+            ' the Other box, which is emptied first so that a standard delimiter is not hidden by
+            ' an earlier profile's custom one.
+            RadioButtonSaveDataDelimiterOther.Text = ""
             Select Case tmpFileReader.SaveDataDelimiter
                 Case vbTab
                     RadioButtonSaveDataDelimiterTab.Checked = True
@@ -105,6 +107,7 @@ Partial Public Class Form1
                     RadioButtonSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
             End Select
             ' Same mapping as the save delimiter above, applied to the parse-to-file delimiter.
+            RadioButtonParseToFileDelimiterOther.Text = ""
             Select Case tmpFileReader.ParseToFileDataDelimiter
                 Case vbTab
                     RadioButtonParseToFileDelimiterTab.Checked = True

@@ -216,14 +216,14 @@ Partial Public Class Form1
     Private Sub ComboBoxProfile_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBoxProfile.MouseDown
 
         If FormHasChanged Then
-            ' While the handler is detached, choosing a profile does not reload the form. It is
-            ' reattached only after Yes or No. After Cancel it stays detached, so the unsaved
-            ' edits stay on screen when another profile is picked.
+            ' While the handler is detached, the save prompt does not reload the form. It is
+            ' reattached after any answer, so a profile picked after Cancel is loaded rather than
+            ' shown with the edits of another.
             RemoveHandler ComboBoxProfile.SelectedIndexChanged, AddressOf ComboBoxProfile_SelectedIndexChanged
             SaveChanges()
             ' The flag is cleared here so it does not cancel the next navigation.
             If FormChangeCancel Then FormChangeCancel = False
-            If OfResult = Windows.Forms.DialogResult.No Or OfResult = Windows.Forms.DialogResult.Yes Then AddHandler ComboBoxProfile.SelectedIndexChanged, AddressOf ComboBoxProfile_SelectedIndexChanged
+            AddHandler ComboBoxProfile.SelectedIndexChanged, AddressOf ComboBoxProfile_SelectedIndexChanged
         End If
     End Sub
     Private Sub ComboBoxProfile_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxProfile.SelectedIndexChanged
@@ -291,8 +291,11 @@ Partial Public Class Form1
                 FormHasChanged = False
             End If
         Catch ex As MyException
+            ' A save that failed cancels the move, so the edits stay on screen.
+            FormChangeCancel = True
             ErrorRoutine()
         Catch
+            FormChangeCancel = True
             ErrNum = 98
             ErrorRoutine()
         End Try

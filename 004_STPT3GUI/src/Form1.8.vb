@@ -144,7 +144,12 @@ Partial Public Class Form1
             TextBoxProfilesInBatchFile.Clear()
             TextBoxInsertionPoints.Clear()
 
-            If IsNothing(SplitProfilesInBatchFile) Then Exit Sub
+            ' With the last profile deleted, the reader's batch list is emptied too.
+            If IsNothing(SplitProfilesInBatchFile) Then
+                tmpFileReader.ProfilesInBatchFile = Nothing
+                tmpFileReader.InsertionPoints = Nothing
+                Exit Sub
+            End If
 
             For z = 0 To UBound(SplitProfilesInBatchFile)
                 If z <> UBound(SplitProfilesInBatchFile) Then
@@ -339,7 +344,11 @@ Partial Public Class Form1
             End If
             ViewerSpecific()
 
+        Catch myEx As MyException
+            ErrorRoutine()
         Catch
+            ErrNum = 199 'Not Yet Designed
+            ErrorRoutine()
         End Try
     End Sub
 
@@ -356,7 +365,8 @@ Partial Public Class Form1
             Dim tmp As Integer
             Dim tmp2 As Integer
             Dim tmpFont As Font
-            tmpFont = RichTextBoxFileViewer.SelectionFont
+            ' A selection over text in several fonts has no SelectionFont; the viewer's font is used.
+            tmpFont = If(RichTextBoxFileViewer.SelectionFont, RichTextBoxFileViewer.Font)
             Dim tmpFontStyle As FontStyle
             If TextFlagSelection <> "" Then
                 tmp = RichTextBoxFileViewer.SelectionStart
@@ -389,7 +399,8 @@ Partial Public Class Form1
             Dim tmp As Integer
             Dim tmp2 As Integer
             Dim tmpFont As Font
-            tmpFont = RichTextBoxFileViewer.SelectionFont
+            ' A selection over text in several fonts has no SelectionFont; the viewer's font is used.
+            tmpFont = If(RichTextBoxFileViewer.SelectionFont, RichTextBoxFileViewer.Font)
             Dim tmpFontStyle As FontStyle
             If StartFlagSelection <> "" Then
                 tmp = RichTextBoxFileViewer.SelectionStart
@@ -421,7 +432,8 @@ Partial Public Class Form1
             Dim tmp As Integer
             Dim tmp2 As Integer
             Dim tmpFont As Font
-            tmpFont = RichTextBoxFileViewer.SelectionFont
+            ' A selection over text in several fonts has no SelectionFont; the viewer's font is used.
+            tmpFont = If(RichTextBoxFileViewer.SelectionFont, RichTextBoxFileViewer.Font)
             Dim tmpFontStyle As FontStyle
             If EndFlagSelection <> "" Then
                 tmp = RichTextBoxFileViewer.SelectionStart
@@ -452,7 +464,8 @@ Partial Public Class Form1
             Dim tmp As Integer
             Dim tmp2 As Integer
             Dim tmpFont As Font
-            tmpFont = RichTextBoxFileViewer.SelectionFont
+            ' A selection over text in several fonts has no SelectionFont; the viewer's font is used.
+            tmpFont = If(RichTextBoxFileViewer.SelectionFont, RichTextBoxFileViewer.Font)
             Dim tmpFontStyle As FontStyle
             If DelimiterSelection <> "" Then
                 tmp = RichTextBoxFileViewer.SelectionStart
@@ -483,7 +496,8 @@ Partial Public Class Form1
             Dim tmp As Integer
             Dim tmp2 As Integer
             Dim tmpFont As Font
-            tmpFont = RichTextBoxFileViewer.SelectionFont
+            ' A selection over text in several fonts has no SelectionFont; the viewer's font is used.
+            tmpFont = If(RichTextBoxFileViewer.SelectionFont, RichTextBoxFileViewer.Font)
             Dim tmpFontStyle As FontStyle
             If EndofDataSelection <> "" Then
                 tmp = RichTextBoxFileViewer.SelectionStart

@@ -43,9 +43,9 @@ Partial Public Class Form1
     ''' earlier value. Any failure other than MyException is rethrown as MyException 152.
     ''' </summary>
     Private Sub ReadingOptions()
+        Dim tt As TextStream = Nothing
         Try
             Dim aa As New FileSystemObject
-            Dim tt As TextStream = Nothing
             Dim holdline As String
             Dim emp(0) As String
             If System.IO.File.Exists(OptionsFile) Then
@@ -100,18 +100,21 @@ Partial Public Class Form1
             ' PersonalFolder is joined to the file name with no separator added, so it must
             ' already end with one.
             If System.IO.File.Exists(PersonalFolder & "Font.bin") Then
-                Dim fs As New FileStream(PersonalFolder & "Font.bin", FileMode.Open)
-                Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                ' The file must hold a serialized Font; any other type fails the cast and ends as
-                ' error 152.
-                Dim Fnt As Font = CType(bf.Deserialize(fs), Font)
-                ' Controls that do not set their own Font take on the form's font.
-                Me.Font = Fnt ' an instance of font class
-                fs.Close()
+                Using fs As New FileStream(PersonalFolder & "Font.bin", FileMode.Open)
+                    Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                    ' The file must hold a serialized Font; any other type fails the cast and ends
+                    ' as error 152, with the file closed.
+                    Dim Fnt As Font = CType(bf.Deserialize(fs), Font)
+                    ' Controls that do not set their own Font take on the form's font.
+                    Me.Font = Fnt ' an instance of font class
+                    fs.Close()
+                End Using
             End If
         Catch ex As MyException
             Throw ex
         Catch
+            ' A line that cannot be read ends the reading; the options file is closed first.
+            If Not IsNothing(tt) Then tt.Close()
             ErrNum = 152
             Throw New MyException(ErrNum)
         End Try
@@ -439,10 +442,9 @@ Partial Public Class Form1
 
     Private Sub ToolStripButtonOutputFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonOutputFont.Click
         Try
-            ' The dialog result is not checked, so the dialog's current Font and Color are applied
-            ' after Cancel too. FontDialog1 is shared by every viewer, so it opens with the last
-            ' font picked for any of them.
-            FontDialog1.ShowDialog()
+            ' Cancel leaves the font and colour as they are. FontDialog1 is shared by every viewer,
+            ' so it opens with the last font picked for any of them.
+            If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             RichTextBoxOutput.ForeColor = FontDialog1.Color
             RichTextBoxOutput.Font = FontDialog1.Font
         Catch
@@ -452,7 +454,7 @@ Partial Public Class Form1
     End Sub
     Private Sub ToolStripButtonOutputStructureFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonOutputStructureFont.Click
         Try
-            FontDialog1.ShowDialog()
+            If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             TreeViewOutputStructure.ForeColor = FontDialog1.Color
             TreeViewOutputStructure.Font = FontDialog1.Font
         Catch
@@ -504,7 +506,7 @@ Partial Public Class Form1
         Try
             ' Both viewer panes and the line number panes get the same font and colour, so they
             ' stay the same size as the text.
-            FontDialog1.ShowDialog()
+            If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             RichTextBoxFileViewer.ForeColor = FontDialog1.Color
             RichTextBoxFileViewer.Font = FontDialog1.Font
             RichTextBoxLineNumbers.ForeColor = FontDialog1.Color

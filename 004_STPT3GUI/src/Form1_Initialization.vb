@@ -153,7 +153,9 @@ Partial Public Class Form1 ' STPT 3.0
 
             TextBoxColumnLabels.Text = tmpFileReader.ColumnLabels ' Blocks of column label positions to read from file and set as text outputs
 
-            ' Delimiters for "Save As" output text file
+            ' Delimiters for "Save As" output text file. The Other box is emptied first, so that a
+            ' standard delimiter is not hidden by an earlier profile's custom one.
+            RadioButtonSaveDataDelimiterOther.Text = ""
             If tmpFileReader.SaveDataDelimiter = vbTab Then
                 RadioButtonSaveDataDelimiterTab.Checked = True
             ElseIf tmpFileReader.SaveDataDelimiter = " " Then
@@ -163,8 +165,8 @@ Partial Public Class Form1 ' STPT 3.0
             ElseIf tmpFileReader.SaveDataDelimiter = "," Then
                 RadioButtonSaveDataDelimiterComma.Checked = True
             Else
-                ' A delimiter other than tab, space, semicolon or comma is shown as the caption of
-                ' the Other button. No radio button is checked here for it.
+                ' A delimiter other than tab, space, semicolon or comma is shown in the Other box,
+                ' which disables the four standard choices.
                 RadioButtonSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
             End If
 
@@ -358,6 +360,7 @@ Partial Public Class Form1 ' STPT 3.0
             TextBoxSkipWords.Text = tmpFileReader.SkipWords
 
             CheckBoxParseToFile.Checked = tmpFileReader.ParseToFile
+            RadioButtonParseToFileDelimiterOther.Text = ""
             If tmpFileReader.ParseToFileDataDelimiter = vbTab Then
                 RadioButtonParseToFileDelimiterTab.Checked = True
             ElseIf tmpFileReader.ParseToFileDataDelimiter = " " Then
@@ -367,8 +370,7 @@ Partial Public Class Form1 ' STPT 3.0
             ElseIf tmpFileReader.ParseToFileDataDelimiter = "," Then
                 RadioButtonParseToFileDelimiterComma.Checked = True
             Else
-                ' An unrecognised delimiter is written into the Other button's caption. That
-                ' button is not checked here.
+                ' An unrecognised delimiter is written into the Other box.
                 RadioButtonParseToFileDelimiterOther.Text = tmpFileReader.ParseToFileDataDelimiter
             End If
 
@@ -421,11 +423,11 @@ Partial Public Class Form1 ' STPT 3.0
                 ButtonClearExcelFileName.Enabled = False
             End If
 
-            ' Checked after the Excel block, so the top left box follows the append setting even
-            ' when Excel output is off. Append on disables it, otherwise it is enabled.
+            ' Checked after the Excel block, so the top left box follows the append setting while
+            ' Excel output is on. Append on disables it, otherwise it is enabled.
             If CheckBoxExcelAppend.Checked Then
                 TextBoxArrayTopLeft.Enabled = False
-            Else
+            ElseIf CheckBoxOutputToExcel.Checked Then
                 TextBoxArrayTopLeft.Enabled = True
             End If
 
@@ -537,18 +539,19 @@ Partial Public Class Form1 ' STPT 3.0
                 ' Each server's name is the first column of its row in the list.
                 Dim tmpSQLServerList2 As Object = tmpDataExport1.GetSQLServerNames
 
-                ' Get SQL server names
+                ' Get SQL server names, in place of those of an earlier profile
+                ComboBoxServerName.Items.Clear()
                 For Each ServerRow As System.Data.DataRow In tmpSQLServerList2.Rows
                     ComboBoxServerName.Items.Add(ServerRow.ItemArray(0))
                 Next
                 ' This block runs after the output-to-database block, so the server, user, schema,
-                ' password and integrated authentication controls follow the database type alone.
-                ' They are enabled only for the entry at index 2.
-                ComboBoxServerName.Enabled = True
-                TextBoxUserName.Enabled = True
-                TextBoxSchemaName.Enabled = True
-                TextBoxPassword.Enabled = True
-                CheckBoxUseIntegratedAuthentication.Enabled = True
+                ' password and integrated authentication controls are set here. They are enabled
+                ' only for the entry at index 2 with output to a database on.
+                ComboBoxServerName.Enabled = CheckBoxOutputToDatabase.Checked
+                TextBoxUserName.Enabled = CheckBoxOutputToDatabase.Checked
+                TextBoxSchemaName.Enabled = CheckBoxOutputToDatabase.Checked
+                TextBoxPassword.Enabled = CheckBoxOutputToDatabase.Checked
+                CheckBoxUseIntegratedAuthentication.Enabled = CheckBoxOutputToDatabase.Checked
             Else
                 ComboBoxServerName.Enabled = False
                 TextBoxUserName.Enabled = False

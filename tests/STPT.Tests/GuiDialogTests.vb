@@ -30,7 +30,23 @@ Public Class GuiDialogTests
         Raise(Main, "ToolStripButtonOutputFileSaveAs_Click", ChooseFile(IO.Path.Combine(Folder, "parsed.txt"), "Save"))
         Assert.Equal({"1.0" & vbTab & "2.0", "3.0" & vbTab & "4.0"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "parsed.txt")))
         Raise(Main, "ToolStripButtonOutputStructureFileSaveAs_Click", ChooseFile(IO.Path.Combine(Folder, "structure.rtf"), "Save"))
-        Assert.Contains("3.0" & vbTab & "4.0", IO.File.ReadAllText(IO.Path.Combine(Folder, "structure.rtf")))
+        Dim SavedStructure As String = IO.File.ReadAllText(IO.Path.Combine(Folder, "structure.rtf"))
+        Assert.StartsWith("{\rtf", SavedStructure)
+        Dim Reread As New RichTextBox
+        Reread.LoadFile(IO.Path.Combine(Folder, "structure.rtf"), RichTextBoxStreamType.RichText)
+        Assert.Equal({"1.0" & vbTab & "2.0", "3.0" & vbTab & "4.0"}, Reread.Lines.Take(2))
+        Main.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FilesHeldOpenForReadingByAnotherProgramAreCompared()
+        Dim Folder As String = NewFolder()
+        Dim Main As Form1 = OpenMainForm()
+        Dim Held As String = WriteLines(Folder, "held.txt", "a", "b")
+        Using Reading As New IO.FileStream(Held, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            Assert.True(CBool(Invoke(Main, "CompareFiles", Held, WriteLines(Folder, "same.txt", "a", "b"))))
+            Assert.False(CBool(Invoke(Main, "CompareFiles", Held, WriteLines(Folder, "other.txt", "a", "c"))))
+        End Using
         Main.Close()
     End Sub
 

@@ -68,14 +68,21 @@ Public Class GuiExecutionTests
         Raise(Main, "TextBoxProfilesInBatchFile_MouseClick")
         Raise(Main, "ButtonDeleteProfileFromBatch_Click")
         Assert.Equal({"Copy"}, Main.TextBoxProfilesInBatchFile.Lines)
-        Main.TextBoxProfilesInDatabase.SelectionStart = 0
-        Raise(Main, "TextBoxProfilesInDatabase_MouseClick")
-        Raise(Main, "ButtonPutProfileInBatch_Click")
+        Main.TextBoxProfilesInBatchFile.SelectionStart = 0
+        Raise(Main, "TextBoxProfilesInBatchFile_MouseClick")
+        Raise(Main, "ButtonDeleteProfileFromBatch_Click")
+        Assert.Equal("", Main.TextBoxProfilesInBatchFile.Text)
+        Dim Reader As clsFileReader = GetField(Main, "tmpFileReader")
+        Assert.True(String.IsNullOrEmpty(Reader.ProfilesInBatchFile))
+        For Each Line As Integer In {1, 0}
+            Main.TextBoxProfilesInDatabase.SelectionStart = Main.TextBoxProfilesInDatabase.GetFirstCharIndexFromLine(Line)
+            Raise(Main, "TextBoxProfilesInDatabase_MouseClick")
+            Raise(Main, "ButtonPutProfileInBatch_Click")
+        Next
         Assert.Equal({"Copy", "Sample"}, Main.TextBoxProfilesInBatchFile.Lines)
         Assert.Equal({"0,0", "0,0"}, Main.TextBoxInsertionPoints.Lines)
 
         Assert.Contains("Batch parsing failed", Raise(Main, "ButtonRunBatch_Click", Click("Close")).Single())
-        Dim Reader As clsFileReader = GetField(Main, "tmpFileReader")
         Assert.Equal("Copy", Reader.Profile)
         Assert.Equal({"Copy", "Sample"}, GetField(Reader, "ProfilesInThisBatch"))
         Raise(Main, "ButtonDeleteAllProfilesFromBatch_Click")
@@ -123,12 +130,12 @@ Public Class GuiExecutionTests
         Dim Main As Form1 = OpenSampleDatabase(Folder)
         Main.TextBoxTextFileName.Text = IO.Path.Combine(Folder, "out.txt")
         Main.TextBoxDataFileName.Text = IO.Path.Combine(Folder, "out.prd")
-        Main.RadioButtonSaveDataDelimiterSemicolon.Checked = True
+        Main.RadioButtonSaveDataDelimiterOther.Text = "|"
         Main.TextBoxtableFileStartFrom.Text = "3"
         Main.TextBoxTableFileIncrement.Text = "2"
         Main.CheckBoxParseToFile.Checked = True
         Main.TextBoxParseToFileName.Text = IO.Path.Combine(Folder, "out.csv")
-        Main.RadioButtonParseToFileDelimiterComma.Checked = True
+        Main.RadioButtonParseToFileDelimiterOther.Text = "#"
         Main.CheckBoxParseToFileTableDelimiter.Checked = True
         Main.CheckBoxOutputToExcel.Checked = True
         Main.TextBoxWorkbookName.Text = IO.Path.Combine(Folder, "out.xlsx")
@@ -152,12 +159,12 @@ Public Class GuiExecutionTests
         Raise(Reopened, "ToolStripButtonOpenDatabase_Click", ChooseFile(IO.Path.Combine(Folder, "sample.stp"), "Open"))
         Assert.Equal(IO.Path.Combine(Folder, "out.txt"), Reopened.TextBoxTextFileName.Text)
         Assert.Equal(IO.Path.Combine(Folder, "out.prd"), Reopened.TextBoxDataFileName.Text)
-        Assert.True(Reopened.RadioButtonSaveDataDelimiterSemicolon.Checked)
+        Assert.Equal("|", Reopened.RadioButtonSaveDataDelimiterOther.Text)
         Assert.Equal("3", Reopened.TextBoxtableFileStartFrom.Text)
         Assert.Equal("2", Reopened.TextBoxTableFileIncrement.Text)
         Assert.True(Reopened.CheckBoxParseToFile.Checked)
         Assert.Equal(IO.Path.Combine(Folder, "out.csv"), Reopened.TextBoxParseToFileName.Text)
-        Assert.True(Reopened.RadioButtonParseToFileDelimiterComma.Checked)
+        Assert.Equal("#", Reopened.RadioButtonParseToFileDelimiterOther.Text)
         Assert.True(Reopened.CheckBoxParseToFileTableDelimiter.Checked)
         Assert.True(Reopened.CheckBoxOutputToExcel.Checked)
         Assert.Equal(IO.Path.Combine(Folder, "out.xlsx"), Reopened.TextBoxWorkbookName.Text)
@@ -174,6 +181,15 @@ Public Class GuiExecutionTests
         Assert.Equal("Row", Reopened.TextBoxRowLabels.Text)
         Assert.True(Reopened.CheckBoxColumnLabelsON.Checked)
         Assert.Equal({"T", "P"}, Reopened.TextBoxColumnLabels.Lines)
+        ' A new profile, and the next one with the standard delimiters, empty the Other boxes.
+        For Each Step_ As String In {"ToolStripButtonProfileNew_Click", "ToolStripButtonProfileFirst_Click", "ToolStripButtonProfileNext_Click"}
+            Raise(Reopened, Step_, Click("No"))
+            Dim Custom As Boolean = Step_.Contains("First")
+            Assert.Equal(If(Custom, "|", ""), Reopened.RadioButtonSaveDataDelimiterOther.Text)
+            Assert.Equal(If(Custom, "#", ""), Reopened.RadioButtonParseToFileDelimiterOther.Text)
+        Next
+        Invoke(Reopened, "GetDataFromForms")
+        Assert.Equal(vbTab, CType(GetField(Reopened, "tmpFileReader"), clsFileReader).SaveDataDelimiter)
         Reopened.Close()
     End Sub
     <Fact>

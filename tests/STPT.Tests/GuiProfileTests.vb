@@ -82,13 +82,21 @@ Public Class GuiProfileTests
             Raise(Main, "ToolStripButtonProfileAdd_Click")
         Next
         Raise(Main, "ToolStripButtonProfileFirst_Click", Click("No"))
+        Assert.False(CBool(Invoke(Main, "OneOrMoreEntriesHaveChanged")))
         Main.TextBoxTextFlag.Text = "kept on screen"
+        Assert.True(CBool(Invoke(Main, "OneOrMoreEntriesHaveChanged")))
         Raise(Main, "ToolStripButtonProfileNext_Click", Click("Cancel"))
         Assert.Equal("kept on screen", Main.TextBoxTextFlag.Text)
         Raise(Main, "ToolStripButtonProfileNext_Click", Click("Yes"))
         Assert.Equal("Two flag", Main.TextBoxTextFlag.Text)
         Raise(Main, "ToolStripButtonProfileFirst_Click")
         Assert.Equal("kept on screen", Main.TextBoxTextFlag.Text)
+        ' Cancel when the profile list is opened, then a pick from it: the picked profile loads.
+        Main.TextBoxTextFlag.Text = "not kept"
+        Raise(Main, "ComboBoxProfile_MouseDown", Click("Cancel"))
+        Main.ComboBoxProfile.SelectedIndex = 1
+        Application.DoEvents()
+        Assert.Equal("Two flag", Main.TextBoxTextFlag.Text)
         Main.Close()
     End Sub
 End Class
