@@ -83,26 +83,23 @@ Public Class ParsingTests
     Public Sub AnOccurrenceItemWithAStepTakesEveryStepthOccurrenceUpToItsEnd()
         Dim Folder As String = NewFolder()
         Dim Blocks As String = WriteLines(Folder, "runs.txt", "Log", "Run: 1", "id 10", "End", "Run: 2", "id 20", "End", "Run: 3", "id 30", "End", "Run: 4", "id 40", "End")
-        Dim Stepped As clsFileReader = LoadSampleProfile(Folder, Sub(P)
-                                                                     P.FileName = Blocks
-                                                                     P.StartFlag = "Run:"
-                                                                     P.StartFlagOccurrence = "2:4:2"
-                                                                     P.EndFlag = "End"
-                                                                     P.TextFlag = "id"
-                                                                     P.LinesRelativeToTextFlag = 0
-                                                                     P.GetNLines = "1"
-                                                                 End Sub)
-        RunAfterLicenceCheck(Stepped)
-        Assert.Equal({6, 12}, Stepped.ParsedLinesInFile)
-        Dim TextFlagStepped As clsFileReader = LoadSampleProfile(Folder, Sub(P)
-                                                                             P.FileName = Blocks
-                                                                             P.TextFlag = "id"
-                                                                             P.TextFlagOccurrence = "2:4:2"
-                                                                             P.LinesRelativeToTextFlag = 0
-                                                                             P.GetNLines = "1"
-                                                                         End Sub)
-        RunAfterLicenceCheck(TextFlagStepped)
-        Assert.Equal({6, 12}, TextFlagStepped.ParsedLinesInFile)
+        Dim Stepped = Function(Setup As Action(Of clsFileReader)) As Array
+                          Dim Reader As clsFileReader = LoadSampleProfile(Folder, Sub(P)
+                                                                                      P.FileName = Blocks
+                                                                                      P.TextFlag = "id"
+                                                                                      P.LinesRelativeToTextFlag = 0
+                                                                                      P.GetNLines = "1"
+                                                                                      Setup(P)
+                                                                                  End Sub)
+                          RunAfterLicenceCheck(Reader)
+                          Return Reader.ParsedLinesInFile
+                      End Function
+        Assert.Equal({6, 12}, Stepped(Sub(P)
+                                          P.StartFlag = "Run:"
+                                          P.StartFlagOccurrence = "2:4:2"
+                                          P.EndFlag = "End"
+                                      End Sub))
+        Assert.Equal({6, 12}, Stepped(Sub(P) P.TextFlagOccurrence = "2:4:2"))
     End Sub
 
     <Fact>
