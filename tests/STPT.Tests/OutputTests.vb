@@ -109,6 +109,17 @@ Public Class OutputTests
                                                               P.Mode = clsFileReader.ParseMode.Table
                                                           End Sub)
         Assert.Equal({({({"T", "P", "F"}), ({"Row1", "1.0", "2.0", "3.0"}), ({"Row2", "4.0", "5.0", "6.0"})}), ({({"T", "P", "F"}), ({"Row1", "7.0", "8.0", "9.0"})})}, Tables.Result)
+        ' More tables than the label step's first buffer holds.
+        Dim Folder As String = NewFolder()
+        Dim Many As clsFileReader = Parsed(Folder, Sub(P)
+                                                       P.FileName = WriteLines(Folder, "many.txt", Enumerable.Range(1, 1002).SelectMany(Function(N) {"Section", "x", CStr(N), ""}).ToArray())
+                                                       P.Mode = clsFileReader.ParseMode.Table
+                                                       P.RowLabelON = True
+                                                       P.RowLabels = "Row"
+                                                       P.RepeatRowLabel = True
+                                                   End Sub)
+        Assert.Equal(1002, Many.Result.Length)
+        Assert.Equal({({"Row", "1002"})}, Many.Result(1001))
     End Sub
 
     <Fact>
