@@ -16,7 +16,7 @@ Public Class DataExportUI
 
     Public Delegate Sub SendString(ByVal entry As String)
 
-    Private _thThreadSerch As System.Threading.Thread
+    Private _thThreadSearch As System.Threading.Thread
     Private _DataSources As DataTable
     Private _suspendEvents As Boolean = True
 
@@ -150,18 +150,18 @@ Public Class DataExportUI
 
     Public Sub GetSQLServerNamesAsync()
         Dim th As New ThreadStart(AddressOf thGetSQLServerNames)
-        If Not (_thThreadSerch Is Nothing) Then
-            If _thThreadSerch.IsAlive Then
+        If Not (_thThreadSearch Is Nothing) Then
+            If _thThreadSearch.IsAlive Then
                 Exit Sub
             Else
-                _thThreadSerch = New Thread(th)
-                _thThreadSerch.Priority = ThreadPriority.BelowNormal
-                _thThreadSerch.Start()
+                _thThreadSearch = New Thread(th)
+                _thThreadSearch.Priority = ThreadPriority.BelowNormal
+                _thThreadSearch.Start()
             End If
         Else
-            _thThreadSerch = New Thread(th)
-            _thThreadSerch.Priority = ThreadPriority.BelowNormal
-            _thThreadSerch.Start()
+            _thThreadSearch = New Thread(th)
+            _thThreadSearch.Priority = ThreadPriority.BelowNormal
+            _thThreadSearch.Start()
         End If
     End Sub
 

@@ -8,8 +8,7 @@ Partial Public Class clsFileReader
     ''' </summary>
     Private Sub RepairDatabase(ByVal DatabaseName As String)
         'repair the database incase it is corrupt
-        Dim i, j, StartProfile, k, ProfileIndex As Short
-        Dim ErrMsg As String
+        Dim i, j, StartProfile, k As Short
         Dim SameContentsFlag As Boolean
         Dim FileInfo As System.IO.FileInfo
         Dim FileName As String
@@ -454,8 +453,7 @@ Partial Public Class clsFileReader
     ''' one. It searches lines StartProfileIndex through EndProfileIndex inclusive.
     ''' </summary>
     Private Sub CheckFieldName(ByVal StartProfileIndex As Short, ByVal EndProfileIndex As Short, ByVal FieldName As String, ByVal DefaultValue As String, Optional ByVal Occ As Integer = 1)
-        Dim i, StartTextIndex, ProfileIndex As Short
-        Dim ErrMsg As String
+        Dim StartTextIndex, ProfileIndex As Short
         Dim Occurrence As Integer
         Dim FoundText() As String
         Try

@@ -1,5 +1,4 @@
 Option Explicit On
-Imports STPT_3_Assembly.clsFileParsingTechniques
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports System.Runtime.InteropServices

@@ -250,8 +250,8 @@ AfterLabels_S:
             ' left as it was.
             If Not IsNothing(CorrectLines) Then LinesInFile = CorrectLines
 
-        Catch tmyexeption As ErrorChecking.MyException
-            Throw tmyexeption
+        Catch tmyexception As ErrorChecking.MyException
+            Throw tmyexception
         Catch
             ErrNum = 45
             Throw New ErrorChecking.MyException(ErrNum)

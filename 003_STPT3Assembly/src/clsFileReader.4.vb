@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
-Imports STPT_3_Assembly.common
-Imports STPT_3_Assembly.File_Handling
 Imports STPT_3_Assembly.ErrorChecking
 Imports ADO = ADODB
 Imports XL = Microsoft.Office.Interop.Excel
@@ -22,7 +20,7 @@ Partial Public Class clsFileReader
         Dim TempArray()() As String
         Dim i As Long
         Dim RowCounter As Long
-        Dim ParsedReccordsInCurrentTable As Long
+        Dim ParsedRecordsInCurrentTable As Long
         'QUALETRO 3.45.1 see last testing results
         Dim RecordsReaded As Long
         Dim j As Integer
@@ -119,7 +117,7 @@ Partial Public Class clsFileReader
                     UBoundR = UBound(SplitAArray, 1)
                 End If
 
-                ParsedReccordsInCurrentTable = 0
+                ParsedRecordsInCurrentTable = 0
                 TempArray = Nothing
 
                 Dim arrCounter As Integer 'must be incremented only inside the table creating process
@@ -155,7 +153,7 @@ Partial Public Class clsFileReader
                                 Dim ArrT(UBound(SplitBArray)) As String
                                 For RI = 0 To UBound(SplitBArray)
                                     ValueToSearchFor = RI
-                                    VDV = Array.Exists(SkipWordsArray, AddressOf SerachInArrayForValue)
+                                    VDV = Array.Exists(SkipWordsArray, AddressOf SearchInArrayForValue)
                                     If VDV = False Then
                                         ArrT(arrCounter2) = SplitBArray(RI)
                                         arrCounter2 = arrCounter2 + 1
@@ -167,8 +165,8 @@ Partial Public Class clsFileReader
                         Else
                             SplitBArray = ReturnFixedWidthColumns(CurrLine)
                         End If
-                        If GetNData > CDbl(LFile(ParsedReccordsInCurrentTable)) Then
-                            RealGTD = CLng(LFile(ParsedReccordsInCurrentTable))
+                        If GetNData > CDbl(LFile(ParsedRecordsInCurrentTable)) Then
+                            RealGTD = CLng(LFile(ParsedRecordsInCurrentTable))
                         Else
                             RealGTD = GetNData
                         End If
@@ -191,11 +189,11 @@ Partial Public Class clsFileReader
                             SplitBArray = EmptyElementAndColumnFilter(SplitBArray, ArrColumnFilter)
                             If Not IsNothing(SplitBArray) Then
                                 If Not ParseToFile Then
-                                    TempColumnArray(ParsedReccordsInCurrentTable) = SplitBArray
+                                    TempColumnArray(ParsedRecordsInCurrentTable) = SplitBArray
                                 Else
                                     WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                                 End If
-                                ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                             End If
 
                         Else
@@ -223,11 +221,11 @@ Partial Public Class clsFileReader
                                 SplitBArray2 = EmptyElementAndColumnFilter(SplitBArray2, ArrColumnFilter)
                                 If Not IsNothing(SplitBArray2) Then
                                     If Not ParseToFile Then
-                                        TempColumnArray(ParsedReccordsInCurrentTable) = SplitBArray2
+                                        TempColumnArray(ParsedRecordsInCurrentTable) = SplitBArray2
                                     Else
                                         WriteText2.WriteLine(Join(SplitBArray2, ParseToFileDataDelimiter))
                                     End If
-                                    ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                    ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                                 End If
                                 RecordsReaded = 0
                                 arrCounter = 0
@@ -252,7 +250,7 @@ Partial Public Class clsFileReader
                             Dim ArrT(UBound(SplitBArray)) As String
                             For RI = 0 To UBound(SplitBArray)
                                 ValueToSearchFor = RI
-                                VDV = Array.Exists(SkipWordsArray, AddressOf SerachInArrayForValue)
+                                VDV = Array.Exists(SkipWordsArray, AddressOf SearchInArrayForValue)
                                 If VDV = False Then
                                     ArrT(arrCounter2) = SplitBArray(RI)
                                     arrCounter2 = arrCounter2 + 1
@@ -273,29 +271,29 @@ Partial Public Class clsFileReader
 
                         If Not IsNothing(SplitBArray) Then
                             If Not ParseToFile Then
-                                TempColumnArray(ParsedReccordsInCurrentTable) = SplitBArray
+                                TempColumnArray(ParsedRecordsInCurrentTable) = SplitBArray
                             Else
                                 WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                             End If
-                            ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                            ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                         End If
                     Else
                         SplitBArray = ReturnFixedWidthColumns(CurrLine)
                         SplitBArray = EmptyElementAndColumnFilter(SplitBArray, ArrColumnFilter)
                         If Not IsNothing(SplitBArray) Then
                             If Not ParseToFile Then
-                                TempColumnArray(ParsedReccordsInCurrentTable) = SplitBArray
+                                TempColumnArray(ParsedRecordsInCurrentTable) = SplitBArray
                             Else
                                 WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                             End If
-                            ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                            ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                         End If
                     End If
 NextRow:
                 Next
 
                 'Resize the table to the number of fullfilled rows.
-                Array.Resize(TempColumnArray, CInt(ParsedReccordsInCurrentTable))
+                Array.Resize(TempColumnArray, CInt(ParsedRecordsInCurrentTable))
                 If Not ParseToFile Then
                     Result = TempColumnArray
                 Else
@@ -317,7 +315,7 @@ NextRow:
                     If ParseToFileTableDelimiter And ParseToFile Then
                         WriteText2.WriteLine(ParseToFileTableDelimiterText)
                     End If
-                    ParsedReccordsInCurrentTable = 0
+                    ParsedRecordsInCurrentTable = 0
                     'To get the GetDataNumber Array temporarily to store the lines with error about the values in the data lines
                     'QUALETRO 3.25.0 divide the number of lines by the number of tables to decide the number of expected records in each tables (named as rdc)
 
@@ -363,7 +361,7 @@ NextRow:
                                     Dim ArrT(UBound(SplitBArray)) As String
                                     For RI = 0 To UBound(SplitBArray)
                                         ValueToSearchFor = RI
-                                        VDV = Array.Exists(SkipWordsArray, AddressOf SerachInArrayForValue)
+                                        VDV = Array.Exists(SkipWordsArray, AddressOf SearchInArrayForValue)
                                         If VDV = False Then
                                             ArrT(arrCounter2) = SplitBArray(RI)
                                             arrCounter2 = arrCounter2 + 1
@@ -399,11 +397,11 @@ NextRow:
                                 If Not IsNothing(SplitBArray) Then
                                     If Not ParseToFile Then
                                         'QUALETRO 4.00.0
-                                        TempTable2(ParsedReccordsInCurrentTable) = SplitBArray
+                                        TempTable2(ParsedRecordsInCurrentTable) = SplitBArray
                                     Else
                                         WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                                     End If
-                                    ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                    ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                                     Line1RealGetNDataTable = Line1RealGetNDataTable + 1
                                 End If
                             Else
@@ -433,11 +431,11 @@ NextRow:
                                     If Not IsNothing(SplitBArray2) Then
                                         If Not ParseToFile Then
 
-                                            TempTable2(ParsedReccordsInCurrentTable) = SplitBArray2
+                                            TempTable2(ParsedRecordsInCurrentTable) = SplitBArray2
                                         Else
                                             WriteText2.WriteLine(Join(SplitBArray2, ParseToFileDataDelimiter))
                                         End If
-                                        ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                        ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                                         Line1RealGetNDataTable = Line1RealGetNDataTable + 1
                                     End If
 
@@ -464,7 +462,7 @@ NextRow:
                                 Dim ArrT(UBound(SplitBArray)) As String
                                 For RI = 0 To UBound(SplitBArray)
                                     ValueToSearchFor = RI
-                                    VDV = Array.Exists(SkipWordsArray, AddressOf SerachInArrayForValue)
+                                    VDV = Array.Exists(SkipWordsArray, AddressOf SearchInArrayForValue)
                                     If VDV = False Then
                                         ArrT(arrCounter2) = SplitBArray(RI)
                                         arrCounter2 = arrCounter2 + 1
@@ -485,11 +483,11 @@ NextRow:
                             SplitBArray = EmptyElementAndColumnFilter(SplitBArray, ArrColumnFilter)
                             If Not IsNothing(SplitBArray) Then
                                 If Not ParseToFile Then
-                                    TempTable2(ParsedReccordsInCurrentTable) = SplitBArray
+                                    TempTable2(ParsedRecordsInCurrentTable) = SplitBArray
                                 Else
                                     WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                                 End If
-                                ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                                 Line1RealGetNDataTable = Line1RealGetNDataTable + 1
                             End If
 
@@ -498,11 +496,11 @@ NextRow:
                             SplitBArray = EmptyElementAndColumnFilter(SplitBArray, ArrColumnFilter)
                             If Not IsNothing(SplitBArray) Then
                                 If Not ParseToFile Then
-                                    TempTable2(ParsedReccordsInCurrentTable) = SplitBArray
+                                    TempTable2(ParsedRecordsInCurrentTable) = SplitBArray
                                 Else
                                     WriteText2.WriteLine(Join(SplitBArray, ParseToFileDataDelimiter))
                                 End If
-                                ParsedReccordsInCurrentTable = ParsedReccordsInCurrentTable + 1
+                                ParsedRecordsInCurrentTable = ParsedRecordsInCurrentTable + 1
                                 Line1RealGetNDataTable = Line1RealGetNDataTable + 1
                             End If
                         End If
@@ -517,7 +515,7 @@ NextRow2:
 
 
                         'Resize the table to the number of fullfilled rows.
-                        Array.Resize(TempTable2, CInt(ParsedReccordsInCurrentTable))
+                        Array.Resize(TempTable2, CInt(ParsedRecordsInCurrentTable))
                         TempTable(i) = TempTable2
 
 
@@ -653,11 +651,11 @@ NextRow2:
             Throw New MyException(ErrNum)
         End Try
     End Function
-    Private Function SerachInArrayForValue(ByVal s As Integer) As Boolean
-        SerachInArrayForValue = False
+    Private Function SearchInArrayForValue(ByVal s As Integer) As Boolean
+        SearchInArrayForValue = False
         Try
             If s = ValueToSearchFor Then
-                SerachInArrayForValue = True
+                SearchInArrayForValue = True
             End If
         Catch ex As MyException
             Throw ex

@@ -239,8 +239,6 @@ Partial Public Class clsFileReader
         'after a single line has been read in.
         'Curentlinc will contain the current line being read
         'into the Array arrparselines
-        'CharCounter is used when a CR is detected.  A CRLF is
-        'counted as a single line, not two lines
         'temp is used to store the current line being read
         'in from the textstream.  This is done so that the 
         'System.InvalideCast error doesn't appear.
@@ -256,11 +254,9 @@ Partial Public Class clsFileReader
         Dim EndLine As Int64
         Dim [Continue] As Boolean
         Dim CurrentLine As Integer
-        Dim CharCounter As Integer
         Dim temp As String
         Dim TotalStringLines As Int64
         Dim IterationCounter As Integer
-        Dim LineInFile As String
         Dim LinesRelative As Int64
         LineNumsCounter = 0
         [Continue] = True

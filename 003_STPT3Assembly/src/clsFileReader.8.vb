@@ -2,7 +2,6 @@ Imports System
 Imports Microsoft.Office.Interop
 Imports ADODB
 Imports ADOX
-Imports Scripting
 Imports System.Data.SqlClient
 
 Partial Public Class clsFileReader
