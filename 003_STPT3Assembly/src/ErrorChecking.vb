@@ -291,10 +291,10 @@ Public Module ErrorChecking
         Public ReadOnly ED As String = Nothing
         Public ReadOnly EDes As String = Nothing
 
-        Public Sub New(ByVal enoum As Integer)
+        Public Sub New(ByVal ErrorNumber As Integer)
 
             MyBase.New()
-            EDes = errorList(enoum)
+            EDes = errorList(ErrorNumber)
 
 
         End Sub
