@@ -3,9 +3,7 @@ Imports System.IO
 Imports System.Globalization.CultureInfo
 Imports System.Environment
 Imports System.Data.OleDb
-Imports ExcelAutomation
 Imports STPT_3_Assembly
-Imports STPT_3_Assembly.common
 Imports Interop.Scripting
 
 Partial Public Class Form1

@@ -1,6 +1,5 @@
 Imports System.Runtime.InteropServices
 Imports Microsoft.VisualBasic.FileIO
-Imports Scripting
 Imports STPT_3_Assembly
 
 Partial Public Class Form1

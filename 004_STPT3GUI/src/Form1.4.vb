@@ -1,13 +1,9 @@
 Option Strict Off
 Option Explicit On 
-Imports WindowsApplication3.InputBox
 Imports STPT_3_Assembly
-Imports STPT_3_Assembly.ErrorMessage
-Imports STPT_3_Assembly.ErrorMessage.clsErrorMessaging
 Imports STPT_3_Assembly.clsFileReader
 Imports STPT_3_Assembly.ErrorChecking
 Imports STPT_3_Assembly.ModuleCommon
-Imports STPT_3_Assembly.ErrorInfoManagement
 Imports Interop.Scripting.StrongNamed
 
 Partial Public Class Form1

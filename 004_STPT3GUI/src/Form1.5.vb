@@ -1,4 +1,3 @@
-Imports STPT_3_Assembly.FileReader
 Imports STPT_3_Assembly.ModuleCommon
 Imports STPT_3_Assembly.ErrorChecking
 Imports System.Drawing.Printing

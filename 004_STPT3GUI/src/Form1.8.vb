@@ -1,8 +1,4 @@
 Imports STPT_3_Assembly
-Imports STPT_3_Assembly.Enums
-Imports STPT_3_Assembly.ItemToProcess
-Imports STPT_3_Assembly.FileReader
-Imports STPT_3_Assembly.Enums.FileSubroutineSwitches
 Imports STPT_3_Assembly.ErrorChecking
 Imports STPT_3_Assembly.ModuleCommon
 Imports STPT_3_Assembly.FileViewLocations
@@ -115,7 +111,6 @@ Partial Public Class Form1
 
 
     Private Sub ButtonDeleteProfileFromBatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDeleteProfileFromBatch.Click
-        Dim WhichLine As Integer
         Dim z As Integer
         Dim SplitProfilesInBatchFile() As String
         Dim ii As Integer
