@@ -92,7 +92,7 @@ Partial Public Class Form1
             ' The four standard delimiters select their own option. Any other string is placed in
             ' the Other box, which is emptied first so that a standard delimiter is not hidden by
             ' an earlier profile's custom one.
-            RadioButtonSaveDataDelimiterOther.Text = ""
+            TextBoxSaveDataDelimiterOther.Text = ""
             Select Case tmpFileReader.SaveDataDelimiter
                 Case vbTab
                     RadioButtonSaveDataDelimiterTab.Checked = True
@@ -103,10 +103,10 @@ Partial Public Class Form1
                 Case ","
                     RadioButtonSaveDataDelimiterComma.Checked = True
                 Case Else
-                    RadioButtonSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
+                    TextBoxSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
             End Select
             ' Same mapping as the save delimiter above, applied to the parse-to-file delimiter.
-            RadioButtonParseToFileDelimiterOther.Text = ""
+            TextBoxParseToFileDelimiterOther.Text = ""
             Select Case tmpFileReader.ParseToFileDataDelimiter
                 Case vbTab
                     RadioButtonParseToFileDelimiterTab.Checked = True
@@ -117,7 +117,7 @@ Partial Public Class Form1
                 Case ","
                     RadioButtonParseToFileDelimiterComma.Checked = True
                 Case Else
-                    RadioButtonParseToFileDelimiterOther.Text = tmpFileReader.ParseToFileDataDelimiter
+                    TextBoxParseToFileDelimiterOther.Text = tmpFileReader.ParseToFileDataDelimiter
             End Select
             TextBoxTextFileName.Text = tmpFileReader.TextFileName
             TextBoxDataFileName.Text = tmpFileReader.DataFileName
@@ -240,7 +240,7 @@ Partial Public Class Form1
             If CheckBoxOutputToDatabase.Checked = True Then
                 TextBoxDatabaseName.Enabled = True
                 TextBoxTableName.Enabled = True
-                ListBoxDatabaseTypes2.Enabled = True
+                ComboBoxDatabaseTypes.Enabled = True
                 CheckBoxDatabaseAppend.Enabled = True
                 CheckBoxAlterTable.Enabled = True
                 ButtonBrowseDatabaseName.Enabled = True
@@ -254,7 +254,7 @@ Partial Public Class Form1
             Else
                 TextBoxDatabaseName.Enabled = False
                 TextBoxTableName.Enabled = False
-                ListBoxDatabaseTypes2.Enabled = False
+                ComboBoxDatabaseTypes.Enabled = False
                 CheckBoxDatabaseAppend.Enabled = False
                 CheckBoxAlterTable.Enabled = False
                 ButtonBrowseDatabaseName.Enabled = False

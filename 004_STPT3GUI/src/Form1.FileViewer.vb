@@ -175,36 +175,36 @@ Partial Public Class Form1
             If SW = 1 And tmpFileReader.LookNextLine Then Exit Sub
 
             ' FirstVisibleLine is zero-based; the margins count from 1.
-            TheFirsVisibleLine = API.FirstVisibleLine(RTB) + 1
+            TheFirstVisibleLine = API.FirstVisibleLine(RTB) + 1
             ' Visible rows are client height over font height; CShort rounds, so 400 / 13 = 30.77
             ' gives 31.
             NumberOfLinesDisplayed = CShort(RTB.ClientSize.Height / RTB.Font.Height)
-            LastLinesDisplayed = TheFirsVisibleLine + NumberOfLinesDisplayed - 1
+            LastLinesDisplayed = TheFirstVisibleLine + NumberOfLinesDisplayed - 1
             Dim NumbLines As Integer = API.LineCount(RTB)
 
             If LastLinesDisplayed >= NumbLines Then LastLinesDisplayed = NumbLines
 
-            For LineCtr = TheFirsVisibleLine To LastLinesDisplayed
+            For LineCtr = TheFirstVisibleLine To LastLinesDisplayed
                 ' The viewer margin always shows plain line numbers; only the output margins
                 ' depend on Mode and MergeTablesInOne.
                 If Not Object.Equals(LN, RichTextBoxLineNumbers) Then
                     If SW = 0 Then
                         If tmpFileReader.Mode = 1 Or tmpFileReader.MergeTablesInOne Then
-                            NumbersList(LineCtr - TheFirsVisibleLine) = CStr(LineCtr)
+                            NumbersList(LineCtr - TheFirstVisibleLine) = CStr(LineCtr)
                         Else
                             ' DisplayRN and DisplayPLF are zero-based while LineCtr is one-based,
                             ' hence the -1.
-                            NumbersList(LineCtr - TheFirsVisibleLine) = DisplayRN(LineCtr - 1)
+                            NumbersList(LineCtr - TheFirstVisibleLine) = DisplayRN(LineCtr - 1)
                         End If
                     Else
                         If tmpFileReader.Mode = 1 Or tmpFileReader.MergeTablesInOne Then
-                            NumbersList(LineCtr - TheFirsVisibleLine) = CStr(tmpFileReader.ParsedLinesInFile(LineCtr - 1))
+                            NumbersList(LineCtr - TheFirstVisibleLine) = CStr(tmpFileReader.ParsedLinesInFile(LineCtr - 1))
                         Else
-                            NumbersList(LineCtr - TheFirsVisibleLine) = DisplayPLF(LineCtr - 1)
+                            NumbersList(LineCtr - TheFirstVisibleLine) = DisplayPLF(LineCtr - 1)
                         End If
                     End If
                 Else
-                    NumbersList(LineCtr - TheFirsVisibleLine) = CStr(LineCtr)
+                    NumbersList(LineCtr - TheFirstVisibleLine) = CStr(LineCtr)
                 End If
             Next LineCtr
             ' Trims to exactly the visible row count; rows past the last line stay Nothing and
@@ -219,7 +219,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Reads TheFirsVisibleLine, LastLinesDisplayed and NumberOfLinesDisplayed as left by the last
+    ''' Reads TheFirstVisibleLine, LastLinesDisplayed and NumberOfLinesDisplayed as left by the last
     ''' UpdateLineNumbers call, so it must run after that call, as the scroll handlers do.
     ''' </summary>
     Private Sub UpdateRelativeLineNumbers(ByVal LN As Object)
@@ -228,8 +228,8 @@ Partial Public Class Form1
         ' 92.
         Dim NumbersList(100) As String
         Try
-            For LineCtr = TheFirsVisibleLine To LastLinesDisplayed
-                NumbersList(LineCtr - TheFirsVisibleLine) = CStr(LineCtr - CurrentLineNumber)
+            For LineCtr = TheFirstVisibleLine To LastLinesDisplayed
+                NumbersList(LineCtr - TheFirstVisibleLine) = CStr(LineCtr - CurrentLineNumber)
             Next LineCtr
             ReDim Preserve NumbersList(NumberOfLinesDisplayed - 1)
             LN.Text = String.Join(vbNewLine, NumbersList)

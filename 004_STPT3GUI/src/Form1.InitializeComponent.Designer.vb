@@ -243,7 +243,7 @@ Partial Public Class Form1
         Me.CheckBoxParseToFileTableDelimiter = New System.Windows.Forms.CheckBox
         Me.GroupBoxParseToFileName = New System.Windows.Forms.GroupBox
         Me.LabelTextParseToFileDelimiterOther = New System.Windows.Forms.Label
-        Me.RadioButtonParseToFileDelimiterOther = New System.Windows.Forms.TextBox
+        Me.TextBoxParseToFileDelimiterOther = New System.Windows.Forms.TextBox
         Me.RadioButtonParseToFileDelimiterComma = New System.Windows.Forms.RadioButton
         Me.RadioButtonParseToFileDelimiterSemicolon = New System.Windows.Forms.RadioButton
         Me.RadioButtonParseToFileDelimiterSpace = New System.Windows.Forms.RadioButton
@@ -253,7 +253,7 @@ Partial Public Class Form1
         Me.LabelParseToFileName = New System.Windows.Forms.Label
         Me.TextBoxParseToFileName = New System.Windows.Forms.TextBox
         Me.GroupBoxDatabase = New System.Windows.Forms.GroupBox
-        Me.ListBoxDatabaseTypes2 = New System.Windows.Forms.ComboBox
+        Me.ComboBoxDatabaseTypes = New System.Windows.Forms.ComboBox
         Me.ComboBoxServerName = New System.Windows.Forms.ComboBox
         Me.CheckBoxUseIntegratedAuthentication = New System.Windows.Forms.CheckBox
         Me.CheckBoxCreateTable = New System.Windows.Forms.CheckBox
@@ -296,7 +296,7 @@ Partial Public Class Form1
         Me.TextBoxTableFileIncrement = New System.Windows.Forms.TextBox
         Me.GroupBoxSaveDataDelimiter = New System.Windows.Forms.GroupBox
         Me.LabelSaveDataDelimiterOther = New System.Windows.Forms.Label
-        Me.RadioButtonSaveDataDelimiterOther = New System.Windows.Forms.TextBox
+        Me.TextBoxSaveDataDelimiterOther = New System.Windows.Forms.TextBox
         Me.RadioButtonSaveDataDelimiterComma = New System.Windows.Forms.RadioButton
         Me.RadioButtonSaveDataDelimiterSemicolon = New System.Windows.Forms.RadioButton
         Me.RadioButtonSaveDataDelimiterSpace = New System.Windows.Forms.RadioButton

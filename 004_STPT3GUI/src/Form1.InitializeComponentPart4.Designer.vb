@@ -29,7 +29,7 @@ Partial Public Class Form1
         'GroupBoxParseToFileName
         '
         Me.GroupBoxParseToFileName.Controls.Add(Me.LabelTextParseToFileDelimiterOther)
-        Me.GroupBoxParseToFileName.Controls.Add(Me.RadioButtonParseToFileDelimiterOther)
+        Me.GroupBoxParseToFileName.Controls.Add(Me.TextBoxParseToFileDelimiterOther)
         Me.GroupBoxParseToFileName.Controls.Add(Me.RadioButtonParseToFileDelimiterComma)
         Me.GroupBoxParseToFileName.Controls.Add(Me.RadioButtonParseToFileDelimiterSemicolon)
         Me.GroupBoxParseToFileName.Controls.Add(Me.RadioButtonParseToFileDelimiterSpace)
@@ -50,12 +50,12 @@ Partial Public Class Form1
         Me.LabelTextParseToFileDelimiterOther.TabIndex = 53
         Me.LabelTextParseToFileDelimiterOther.Text = "Other"
         '
-        'RadioButtonParseToFileDelimiterOther
+        'TextBoxParseToFileDelimiterOther
         '
-        Me.RadioButtonParseToFileDelimiterOther.Location = New System.Drawing.Point(301, 19)
-        Me.RadioButtonParseToFileDelimiterOther.Name = "RadioButtonParseToFileDelimiterOther"
-        Me.RadioButtonParseToFileDelimiterOther.Size = New System.Drawing.Size(64, 20)
-        Me.RadioButtonParseToFileDelimiterOther.TabIndex = 52
+        Me.TextBoxParseToFileDelimiterOther.Location = New System.Drawing.Point(301, 19)
+        Me.TextBoxParseToFileDelimiterOther.Name = "TextBoxParseToFileDelimiterOther"
+        Me.TextBoxParseToFileDelimiterOther.Size = New System.Drawing.Size(64, 20)
+        Me.TextBoxParseToFileDelimiterOther.TabIndex = 52
         '
         'RadioButtonParseToFileDelimiterComma
         '
@@ -139,7 +139,7 @@ Partial Public Class Form1
         'GroupBoxDatabase
         '
         Me.GroupBoxDatabase.BackColor = System.Drawing.Color.FromArgb(CType(CType(193, Byte), Integer), CType(CType(203, Byte), Integer), CType(CType(219, Byte), Integer))
-        Me.GroupBoxDatabase.Controls.Add(Me.ListBoxDatabaseTypes2)
+        Me.GroupBoxDatabase.Controls.Add(Me.ComboBoxDatabaseTypes)
         Me.GroupBoxDatabase.Controls.Add(Me.ComboBoxServerName)
         Me.GroupBoxDatabase.Controls.Add(Me.CheckBoxUseIntegratedAuthentication)
         Me.GroupBoxDatabase.Controls.Add(Me.CheckBoxCreateTable)
@@ -167,15 +167,15 @@ Partial Public Class Form1
         Me.GroupBoxDatabase.TabStop = False
         Me.GroupBoxDatabase.Text = "Output to Database"
         '
-        'ListBoxDatabaseTypes2
+        'ComboBoxDatabaseTypes
         '
-        Me.ListBoxDatabaseTypes2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ListBoxDatabaseTypes2.FormattingEnabled = True
-        Me.ListBoxDatabaseTypes2.Items.AddRange(New Object() {"MS Access 2007", "MS Access (older)", "SQL"})
-        Me.ListBoxDatabaseTypes2.Location = New System.Drawing.Point(13, 35)
-        Me.ListBoxDatabaseTypes2.Name = "ListBoxDatabaseTypes2"
-        Me.ListBoxDatabaseTypes2.Size = New System.Drawing.Size(112, 21)
-        Me.ListBoxDatabaseTypes2.TabIndex = 72
+        Me.ComboBoxDatabaseTypes.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxDatabaseTypes.FormattingEnabled = True
+        Me.ComboBoxDatabaseTypes.Items.AddRange(New Object() {"MS Access 2007", "MS Access (older)", "SQL"})
+        Me.ComboBoxDatabaseTypes.Location = New System.Drawing.Point(13, 35)
+        Me.ComboBoxDatabaseTypes.Name = "ComboBoxDatabaseTypes"
+        Me.ComboBoxDatabaseTypes.Size = New System.Drawing.Size(112, 21)
+        Me.ComboBoxDatabaseTypes.TabIndex = 72
         '
         'ComboBoxServerName
         '
@@ -557,7 +557,7 @@ Partial Public Class Form1
         'GroupBoxSaveDataDelimiter
         '
         Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.LabelSaveDataDelimiterOther)
-        Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.RadioButtonSaveDataDelimiterOther)
+        Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.TextBoxSaveDataDelimiterOther)
         Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.RadioButtonSaveDataDelimiterComma)
         Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.RadioButtonSaveDataDelimiterSemicolon)
         Me.GroupBoxSaveDataDelimiter.Controls.Add(Me.RadioButtonSaveDataDelimiterSpace)
@@ -578,12 +578,12 @@ Partial Public Class Form1
         Me.LabelSaveDataDelimiterOther.TabIndex = 53
         Me.LabelSaveDataDelimiterOther.Text = "Other"
         '
-        'RadioButtonSaveDataDelimiterOther
+        'TextBoxSaveDataDelimiterOther
         '
-        Me.RadioButtonSaveDataDelimiterOther.Location = New System.Drawing.Point(301, 19)
-        Me.RadioButtonSaveDataDelimiterOther.Name = "RadioButtonSaveDataDelimiterOther"
-        Me.RadioButtonSaveDataDelimiterOther.Size = New System.Drawing.Size(64, 20)
-        Me.RadioButtonSaveDataDelimiterOther.TabIndex = 52
+        Me.TextBoxSaveDataDelimiterOther.Location = New System.Drawing.Point(301, 19)
+        Me.TextBoxSaveDataDelimiterOther.Name = "TextBoxSaveDataDelimiterOther"
+        Me.TextBoxSaveDataDelimiterOther.Size = New System.Drawing.Size(64, 20)
+        Me.TextBoxSaveDataDelimiterOther.TabIndex = 52
         '
         'RadioButtonSaveDataDelimiterComma
         '

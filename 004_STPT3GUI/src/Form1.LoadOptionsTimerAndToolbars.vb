@@ -188,12 +188,12 @@ Partial Public Class Form1
             ErrorRoutine()
         End Try
     End Sub
-    Private Sub RadioButtonParseToFileDelimiterOther_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonParseToFileDelimiterOther.TextChanged
+    Private Sub TextBoxParseToFileDelimiterOther_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxParseToFileDelimiterOther.TextChanged
         FormHasChanged = True
         Try
             ' Any non-empty caption on the "other" radio button disables the four fixed delimiter
             ' choices; an empty caption turns them back on.
-            If RadioButtonParseToFileDelimiterOther.Text <> "" Then
+            If TextBoxParseToFileDelimiterOther.Text <> "" Then
                 RadioButtonParseToFileDelimiterComma.Enabled = False
                 RadioButtonParseToFileDelimiterSemicolon.Enabled = False
                 RadioButtonParseToFileDelimiterSpace.Enabled = False

@@ -189,7 +189,7 @@ Partial Public Class Form1
                 Me.Font = FontDialog1.Font
                 Me.ListBoxMode.Font = FontDialog1.Font
                 Me.ListBoxPostParseOptions.Font = FontDialog1.Font
-                Me.ListBoxDatabaseTypes2.Font = FontDialog1.Font
+                Me.ComboBoxDatabaseTypes.Font = FontDialog1.Font
 
             End If
 
@@ -208,7 +208,7 @@ Partial Public Class Form1
                 Me.ForeColor = ColorDialog1.Color
                 Me.ListBoxMode.ForeColor = ColorDialog1.Color
                 Me.ListBoxPostParseOptions.ForeColor = ColorDialog1.Color
-                Me.ListBoxDatabaseTypes2.ForeColor = ColorDialog1.Color
+                Me.ComboBoxDatabaseTypes.ForeColor = ColorDialog1.Color
 
             End If
         Catch ex As Exception
@@ -291,7 +291,7 @@ Partial Public Class Form1
             Me.Font = orgFont
             Me.ListBoxMode.Font = orgFont
             Me.ListBoxPostParseOptions.Font = orgFont
-            Me.ListBoxDatabaseTypes2.Font = orgFont
+            Me.ComboBoxDatabaseTypes.Font = orgFont
         Catch ex As Exception
         End Try
     End Sub
@@ -373,11 +373,11 @@ Partial Public Class Form1
         prevTab = 7
     End Sub
 
-    Private Sub ListBoxDatabaseTypes2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxDatabaseTypes2.SelectedIndexChanged
+    Private Sub ComboBoxDatabaseTypes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxDatabaseTypes.SelectedIndexChanged
         FormHasChanged = True
         ' Only index 2 fetches server names and enables the connection fields. The number depends
         ' on the order of the items, so reordering them means changing it.
-        If Me.ListBoxDatabaseTypes2.SelectedIndex = 2 Then
+        If Me.ComboBoxDatabaseTypes.SelectedIndex = 2 Then
             Dim tmpDataExportUI As New DataExportUI
             Dim tmpDT As DataTable
             tmpDT = tmpDataExportUI.GetSQLServerNames

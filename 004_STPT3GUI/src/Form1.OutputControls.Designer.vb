@@ -15,7 +15,7 @@ Partial Class Form1
     Friend WithEvents TextBoxtableFileStartFrom As System.Windows.Forms.TextBox
     Friend WithEvents GroupBoxSaveDataDelimiter As System.Windows.Forms.GroupBox
     Friend WithEvents LabelSaveDataDelimiterOther As System.Windows.Forms.Label
-    Friend WithEvents RadioButtonSaveDataDelimiterOther As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxSaveDataDelimiterOther As System.Windows.Forms.TextBox
     Friend WithEvents RadioButtonSaveDataDelimiterComma As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButtonSaveDataDelimiterSemicolon As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButtonSaveDataDelimiterSpace As System.Windows.Forms.RadioButton

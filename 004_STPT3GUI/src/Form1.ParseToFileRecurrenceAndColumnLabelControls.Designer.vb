@@ -8,7 +8,7 @@ Partial Class Form1
     Friend WithEvents CheckBoxParseToFileTableDelimiter As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBoxParseToFileName As System.Windows.Forms.GroupBox
     Friend WithEvents LabelTextParseToFileDelimiterOther As System.Windows.Forms.Label
-    Friend WithEvents RadioButtonParseToFileDelimiterOther As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxParseToFileDelimiterOther As System.Windows.Forms.TextBox
     Friend WithEvents RadioButtonParseToFileDelimiterComma As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButtonParseToFileDelimiterSemicolon As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButtonParseToFileDelimiterSpace As System.Windows.Forms.RadioButton

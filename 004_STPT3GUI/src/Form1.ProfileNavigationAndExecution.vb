@@ -56,8 +56,8 @@ Partial Public Class Form1
             tmpFileReader.ColumnLabels = Join(TextBoxColumnLabels.Lines, vbCrLf)
             ' A non-empty caption on the Other button wins over whichever button is checked. If no
             ' branch matches, SaveDataDelimiter keeps its previous value.
-            If Not (RadioButtonSaveDataDelimiterOther.Text = "") Then
-                tmpFileReader.SaveDataDelimiter = RadioButtonSaveDataDelimiterOther.Text
+            If Not (TextBoxSaveDataDelimiterOther.Text = "") Then
+                tmpFileReader.SaveDataDelimiter = TextBoxSaveDataDelimiterOther.Text
             ElseIf RadioButtonSaveDataDelimiterTab.Checked Then
                 tmpFileReader.SaveDataDelimiter = vbTab
             ElseIf RadioButtonSaveDataDelimiterSpace.Checked Then
@@ -126,8 +126,8 @@ Partial Public Class Form1
             tmpFileReader.ParseToFile = CheckBoxParseToFile.Checked
             ' This uses the same order as the save delimiter: the Other caption first, then tab,
             ' space, semicolon and comma. If none applies, the old value stays.
-            If Not (RadioButtonParseToFileDelimiterOther.Text = "") Then
-                tmpFileReader.ParseToFileDataDelimiter = RadioButtonParseToFileDelimiterOther.Text
+            If Not (TextBoxParseToFileDelimiterOther.Text = "") Then
+                tmpFileReader.ParseToFileDataDelimiter = TextBoxParseToFileDelimiterOther.Text
             ElseIf RadioButtonParseToFileDelimiterTab.Checked Then
                 tmpFileReader.ParseToFileDataDelimiter = vbTab
             ElseIf RadioButtonParseToFileDelimiterSpace.Checked Then
@@ -162,7 +162,7 @@ Partial Public Class Form1
             tmpFileReader.CreateTable = CheckBoxCreateTable.Checked
             ' This has the same offset: the first database type stores 1 and no selection stores
             ' 0.
-            tmpFileReader.DBType = ListBoxDatabaseTypes2.SelectedIndex + 1
+            tmpFileReader.DBType = ComboBoxDatabaseTypes.SelectedIndex + 1
         Catch ex As MyException
             ' A MyException passes through with its own error number. Any other failure, such as a
             ' conversion error from a text box, becomes error 104.

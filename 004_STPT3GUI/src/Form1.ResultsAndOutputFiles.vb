@@ -370,7 +370,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RadioButtonSaveDataDelimiterOther_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonSaveDataDelimiterOther.TextChanged
+    Private Sub TextBoxSaveDataDelimiterOther_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxSaveDataDelimiterOther.TextChanged
 
         ' If string is nothing then enable radio buttons
 
@@ -380,7 +380,7 @@ Partial Public Class Form1
 
             ' Any non-empty custom delimiter disables the four standard choices. Clearing it
             ' enables them again.
-            If Me.RadioButtonSaveDataDelimiterOther.Text <> "" Then
+            If Me.TextBoxSaveDataDelimiterOther.Text <> "" Then
 
                 Me.RadioButtonSaveDataDelimiterComma.Enabled = False ' grey out other standard characters
                 Me.RadioButtonSaveDataDelimiterSemicolon.Enabled = False

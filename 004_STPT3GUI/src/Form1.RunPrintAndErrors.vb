@@ -307,7 +307,7 @@ Partial Public Class Form1
 
                 TextBoxDatabaseName.Enabled = True
                 TextBoxTableName.Enabled = True
-                ListBoxDatabaseTypes2.Enabled = True
+                ComboBoxDatabaseTypes.Enabled = True
 
                 CheckBoxDatabaseAppend.Enabled = True
                 CheckBoxAlterTable.Enabled = True
@@ -320,7 +320,7 @@ Partial Public Class Form1
             Else
                 TextBoxDatabaseName.Enabled = False
                 TextBoxTableName.Enabled = False
-                ListBoxDatabaseTypes2.Enabled = False
+                ComboBoxDatabaseTypes.Enabled = False
 
                 CheckBoxDatabaseAppend.Enabled = False
                 CheckBoxAlterTable.Enabled = False
@@ -492,9 +492,9 @@ Partial Public Class Form1
             ' A non-empty Other text wins even when another radio button is the checked one. If
             ' the text is empty and no button is checked, SaveDataDelimiter keeps whatever value
             ' it already had.
-            If RadioButtonSaveDataDelimiterOther.Text <> "" Then
+            If TextBoxSaveDataDelimiterOther.Text <> "" Then
                 'Other delimiter type specified by the user
-                tmpFileReader2.SaveDataDelimiter = RadioButtonSaveDataDelimiterOther.Text
+                tmpFileReader2.SaveDataDelimiter = TextBoxSaveDataDelimiterOther.Text
             ElseIf RadioButtonSaveDataDelimiterTab.Checked Then
                 tmpFileReader2.SaveDataDelimiter = vbTab
             ElseIf RadioButtonSaveDataDelimiterSpace.Checked Then
@@ -567,9 +567,9 @@ Partial Public Class Form1
 
             ' Same rule as the save delimiter: non-empty Other text wins, and with nothing
             ' selected the previous ParseToFileDataDelimiter is kept.
-            If RadioButtonParseToFileDelimiterOther.Text <> "" Then
+            If TextBoxParseToFileDelimiterOther.Text <> "" Then
                 'Other delimiter type specified by the user
-                tmpFileReader2.ParseToFileDataDelimiter = RadioButtonParseToFileDelimiterOther.Text
+                tmpFileReader2.ParseToFileDataDelimiter = TextBoxParseToFileDelimiterOther.Text
             ElseIf RadioButtonParseToFileDelimiterTab.Checked Then
                 tmpFileReader2.ParseToFileDataDelimiter = vbTab
             ElseIf RadioButtonParseToFileDelimiterSpace.Checked Then

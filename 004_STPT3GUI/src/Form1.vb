@@ -16,17 +16,13 @@ Partial Public Class Form1
     Friend WithEvents btn_enterRegKey As System.Windows.Forms.Button
     Friend WithEvents lbl_status As System.Windows.Forms.Label
     Friend WithEvents lbl_regStatus As System.Windows.Forms.Label
-    ''' <summary>
-    ''' Despite its ListBox prefix this field is a ComboBox, so its selection is read through
-    ''' ComboBox members such as SelectedItem and Text.
-    ''' </summary>
-    Friend WithEvents ListBoxDatabaseTypes2 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxDatabaseTypes As System.Windows.Forms.ComboBox
     Friend WithEvents lbl_key As System.Windows.Forms.Label
     Friend WithEvents lbl_regKey As System.Windows.Forms.Label
     Friend WithEvents lbl_version As System.Windows.Forms.Label
     Friend WithEvents lbl_patent As System.Windows.Forms.Label
 
-    Public TheFirsVisibleLine As Integer 'First visible line in the file Viewer window 
+    Public TheFirstVisibleLine As Integer 'First visible line in the file Viewer window 
     ''' <summary>
     ''' Same Int16 range as TextModeConst, while the line-number fields around it are Integer.
     ''' Arithmetic mixing this field with an Integer is done in Integer, but storing the result back

@@ -155,7 +155,7 @@ Partial Public Class Form1 ' STPT 3.0
 
             ' Delimiters for "Save As" output text file. The Other box is emptied first, so that a
             ' standard delimiter is not hidden by an earlier profile's custom one.
-            RadioButtonSaveDataDelimiterOther.Text = ""
+            TextBoxSaveDataDelimiterOther.Text = ""
             If tmpFileReader.SaveDataDelimiter = vbTab Then
                 RadioButtonSaveDataDelimiterTab.Checked = True
             ElseIf tmpFileReader.SaveDataDelimiter = " " Then
@@ -167,7 +167,7 @@ Partial Public Class Form1 ' STPT 3.0
             Else
                 ' A delimiter other than tab, space, semicolon or comma is shown in the Other box,
                 ' which disables the four standard choices.
-                RadioButtonSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
+                TextBoxSaveDataDelimiterOther.Text = tmpFileReader.SaveDataDelimiter
             End If
 
             TextBoxTextFileName.Text = tmpFileReader.TextFileName ' Output text file name                
@@ -360,7 +360,7 @@ Partial Public Class Form1 ' STPT 3.0
             TextBoxSkipWords.Text = tmpFileReader.SkipWords
 
             CheckBoxParseToFile.Checked = tmpFileReader.ParseToFile
-            RadioButtonParseToFileDelimiterOther.Text = ""
+            TextBoxParseToFileDelimiterOther.Text = ""
             If tmpFileReader.ParseToFileDataDelimiter = vbTab Then
                 RadioButtonParseToFileDelimiterTab.Checked = True
             ElseIf tmpFileReader.ParseToFileDataDelimiter = " " Then
@@ -371,7 +371,7 @@ Partial Public Class Form1 ' STPT 3.0
                 RadioButtonParseToFileDelimiterComma.Checked = True
             Else
                 ' An unrecognised delimiter is written into the Other box.
-                RadioButtonParseToFileDelimiterOther.Text = tmpFileReader.ParseToFileDataDelimiter
+                TextBoxParseToFileDelimiterOther.Text = tmpFileReader.ParseToFileDataDelimiter
             End If
 
             TextBoxParseToFileName.Text = tmpFileReader.ParseToFileFileName
@@ -436,7 +436,7 @@ Partial Public Class Form1 ' STPT 3.0
             If CheckBoxOutputToDatabase.Checked Then
                 TextBoxDatabaseName.Enabled = True
                 TextBoxTableName.Enabled = True
-                ListBoxDatabaseTypes2.Enabled = True
+                ComboBoxDatabaseTypes.Enabled = True
                 CheckBoxDatabaseAppend.Enabled = True
                 CheckBoxAlterTable.Enabled = True
                 ButtonBrowseDatabaseName.Enabled = True
@@ -450,7 +450,7 @@ Partial Public Class Form1 ' STPT 3.0
             Else
                 TextBoxDatabaseName.Enabled = False
                 TextBoxTableName.Enabled = False
-                ListBoxDatabaseTypes2.Enabled = False
+                ComboBoxDatabaseTypes.Enabled = False
                 CheckBoxDatabaseAppend.Enabled = False
                 CheckBoxAlterTable.Enabled = False
                 ButtonBrowseDatabaseName.Enabled = False
@@ -529,11 +529,11 @@ Partial Public Class Form1 ' STPT 3.0
             CheckBoxCreateTable.Checked = tmpFileReader.CreateTable
 
             ' Set the type
-            ListBoxDatabaseTypes2.SelectedIndex = CInt(tmpFileReader.DBType) - 1 ' Output to database
+            ComboBoxDatabaseTypes.SelectedIndex = CInt(tmpFileReader.DBType) - 1 ' Output to database
 
 
             ' Get SQL server names
-            If ListBoxDatabaseTypes2.SelectedIndex = 2 Then
+            If ComboBoxDatabaseTypes.SelectedIndex = 2 Then
                 ' SQL Server Names
                 Dim tmpDataExport1 As New STPT_3_Assembly.DataExportUI
                 ' Each server's name is the first column of its row in the list.

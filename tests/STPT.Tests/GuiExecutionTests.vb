@@ -130,12 +130,12 @@ Public Class GuiExecutionTests
         Dim Main As Form1 = OpenSampleDatabase(Folder)
         Main.TextBoxTextFileName.Text = IO.Path.Combine(Folder, "out.txt")
         Main.TextBoxDataFileName.Text = IO.Path.Combine(Folder, "out.prd")
-        Main.RadioButtonSaveDataDelimiterOther.Text = "|"
+        Main.TextBoxSaveDataDelimiterOther.Text = "|"
         Main.TextBoxtableFileStartFrom.Text = "3"
         Main.TextBoxTableFileIncrement.Text = "2"
         Main.CheckBoxParseToFile.Checked = True
         Main.TextBoxParseToFileName.Text = IO.Path.Combine(Folder, "out.csv")
-        Main.RadioButtonParseToFileDelimiterOther.Text = "#"
+        Main.TextBoxParseToFileDelimiterOther.Text = "#"
         Main.CheckBoxParseToFileTableDelimiter.Checked = True
         Main.CheckBoxOutputToExcel.Checked = True
         Main.TextBoxWorkbookName.Text = IO.Path.Combine(Folder, "out.xlsx")
@@ -145,7 +145,7 @@ Public Class GuiExecutionTests
         Main.CheckBoxOutputToDatabase.Checked = True
         Main.TextBoxDatabaseName.Text = IO.Path.Combine(Folder, "out.mdb")
         Main.TextBoxTableName.Text = "Parsed"
-        Main.ListBoxDatabaseTypes2.SelectedIndex = 1
+        Main.ComboBoxDatabaseTypes.SelectedIndex = 1
         Main.CheckBoxDatabaseAppend.Checked = False
         Main.CheckBoxAlterTable.Checked = False
         Main.CheckBoxRowLabelsON.Checked = True
@@ -159,12 +159,12 @@ Public Class GuiExecutionTests
         Raise(Reopened, "ToolStripButtonOpenDatabase_Click", ChooseFile(IO.Path.Combine(Folder, "sample.stp"), "Open"))
         Assert.Equal(IO.Path.Combine(Folder, "out.txt"), Reopened.TextBoxTextFileName.Text)
         Assert.Equal(IO.Path.Combine(Folder, "out.prd"), Reopened.TextBoxDataFileName.Text)
-        Assert.Equal("|", Reopened.RadioButtonSaveDataDelimiterOther.Text)
+        Assert.Equal("|", Reopened.TextBoxSaveDataDelimiterOther.Text)
         Assert.Equal("3", Reopened.TextBoxtableFileStartFrom.Text)
         Assert.Equal("2", Reopened.TextBoxTableFileIncrement.Text)
         Assert.True(Reopened.CheckBoxParseToFile.Checked)
         Assert.Equal(IO.Path.Combine(Folder, "out.csv"), Reopened.TextBoxParseToFileName.Text)
-        Assert.Equal("#", Reopened.RadioButtonParseToFileDelimiterOther.Text)
+        Assert.Equal("#", Reopened.TextBoxParseToFileDelimiterOther.Text)
         Assert.True(Reopened.CheckBoxParseToFileTableDelimiter.Checked)
         Assert.True(Reopened.CheckBoxOutputToExcel.Checked)
         Assert.Equal(IO.Path.Combine(Folder, "out.xlsx"), Reopened.TextBoxWorkbookName.Text)
@@ -174,7 +174,7 @@ Public Class GuiExecutionTests
         Assert.True(Reopened.CheckBoxOutputToDatabase.Checked)
         Assert.Equal(IO.Path.Combine(Folder, "out.mdb"), Reopened.TextBoxDatabaseName.Text)
         Assert.Equal("Parsed", Reopened.TextBoxTableName.Text)
-        Assert.Equal(1, Reopened.ListBoxDatabaseTypes2.SelectedIndex)
+        Assert.Equal(1, Reopened.ComboBoxDatabaseTypes.SelectedIndex)
         Assert.False(Reopened.CheckBoxDatabaseAppend.Checked)
         Assert.False(Reopened.CheckBoxAlterTable.Checked)
         Assert.True(Reopened.CheckBoxRowLabelsON.Checked)
@@ -185,8 +185,8 @@ Public Class GuiExecutionTests
         For Each Step_ As String In {"ToolStripButtonProfileNew_Click", "ToolStripButtonProfileFirst_Click", "ToolStripButtonProfileNext_Click"}
             Raise(Reopened, Step_, Click("No"))
             Dim Custom As Boolean = Step_.Contains("First")
-            Assert.Equal(If(Custom, "|", ""), Reopened.RadioButtonSaveDataDelimiterOther.Text)
-            Assert.Equal(If(Custom, "#", ""), Reopened.RadioButtonParseToFileDelimiterOther.Text)
+            Assert.Equal(If(Custom, "|", ""), Reopened.TextBoxSaveDataDelimiterOther.Text)
+            Assert.Equal(If(Custom, "#", ""), Reopened.TextBoxParseToFileDelimiterOther.Text)
         Next
         Invoke(Reopened, "GetDataFromForms")
         Assert.Equal(vbTab, CType(GetField(Reopened, "tmpFileReader"), clsFileReader).SaveDataDelimiter)
@@ -202,7 +202,7 @@ Public Class GuiExecutionTests
         Main.CheckBoxOutputToDatabase.Checked = True
         Main.TextBoxDatabaseName.Text = IO.Path.Combine(Folder, "rows.accdb")
         Main.TextBoxTableName.Text = "Rows"
-        Main.ListBoxDatabaseTypes2.SelectedIndex = 0
+        Main.ComboBoxDatabaseTypes.SelectedIndex = 0
         Invoke(Main, "GetDataFromForms")
         Dim Reader As clsFileReader = GetField(Main, "tmpFileReader")
         RunAfterLicenceCheck(Reader)
@@ -225,7 +225,7 @@ Public Class GuiExecutionTests
         Dim Folder As String = NewFolder()
         Dim Main As Form1 = OpenSampleDatabase(Folder)
         Main.CheckBoxOutputToDatabase.Checked = True
-        Main.ListBoxDatabaseTypes2.SelectedIndex = 2
+        Main.ComboBoxDatabaseTypes.SelectedIndex = 2
         Assert.Empty(Main.ComboBoxServerName.Items)
         Assert.True(Main.ComboBoxServerName.Enabled)
         Main.ComboBoxServerName.Text = "127.0.0.1,14330"
@@ -238,7 +238,7 @@ Public Class GuiExecutionTests
 
         Dim Reopened As Form1 = OpenMainForm()
         Assert.Single(Raise(Reopened, "ToolStripButtonOpenDatabase_Click", ChooseFile(IO.Path.Combine(Folder, "sample.stp"), "Open")))
-        Assert.Equal(2, Reopened.ListBoxDatabaseTypes2.SelectedIndex)
+        Assert.Equal(2, Reopened.ComboBoxDatabaseTypes.SelectedIndex)
         Assert.Equal("127.0.0.1,14330", Reopened.ComboBoxServerName.Text)
         Assert.Equal("dbo", Reopened.TextBoxSchemaName.Text)
         Assert.Equal("stpt", Reopened.TextBoxUserName.Text)
