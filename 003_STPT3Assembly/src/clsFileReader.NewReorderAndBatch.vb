@@ -14,7 +14,7 @@ Partial Public Class clsFileReader
         StartMax = 100
         TempArrayRows = 10
         ' RepairDatabase finds the end of a profile by this line's leading "______".
-        Seperator = "__________________________________________________________"
+        Separator = "__________________________________________________________"
         DefaultMaxFileSize = FileSizeLimitForParsing
         ClassTimer = New Timers.Timer
         AddHandler ClassTimer.Elapsed, AddressOf TimerProc

@@ -380,9 +380,9 @@ Partial Public Class clsFileReader
 
                 'write the profile seperator
                 ReDim Preserve RepairEntireDatabaseContentsArray(WriteStartIndex + 1)
-                ' The Seperator member is written instead of the original line, so a separator
+                ' The Separator member is written instead of the original line, so a separator
                 ' line with other text counts as a change.
-                RepairEntireDatabaseContentsArray(WriteStartIndex) = Seperator
+                RepairEntireDatabaseContentsArray(WriteStartIndex) = Separator
                 WriteStartIndex += 1
 
                 'write a blank line
@@ -394,7 +394,7 @@ Partial Public Class clsFileReader
                 ' This reserves one empty slot. The next profile's first field overwrites it.
                 ' After the last profile it stays Nothing, and Join writes it as an empty last
                 ' line. Example: a file ending in "______" CrLf CrLf splits to [..., "______", "",
-                ' ""]. The rebuilt [..., Seperator, "", Nothing] compares equal when Seperator is
+                ' ""]. The rebuilt [..., Separator, "", Nothing] compares equal when Separator is
                 ' "______", because VB treats Nothing as "".
                 ReDim Preserve RepairEntireDatabaseContentsArray(WriteStartIndex)
 

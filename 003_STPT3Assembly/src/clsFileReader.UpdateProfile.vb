@@ -413,7 +413,7 @@ Partial Public Class clsFileReader
             If (ProfileExist = False And CreateNewProfile = True) = True Then
 
                 ' The file is written from this string; the array is split from it after the write.
-                EntireDatabaseContents = EntireDatabaseContents & Join(CollectedProfileParameters, vbNewLine) & vbNewLine & Seperator & vbNewLine & vbNewLine
+                EntireDatabaseContents = EntireDatabaseContents & Join(CollectedProfileParameters, vbNewLine) & vbNewLine & Separator & vbNewLine & vbNewLine
 
             ElseIf ProfileExist = True Then
 
@@ -436,7 +436,7 @@ Partial Public Class clsFileReader
                 ReDim Preserve NewContentsArray(ImpendingArrayPosition)
                 ' This element carries its own line break, so after the Join below an empty line
                 ' follows the separator.
-                NewContentsArray.SetValue(Seperator & vbNewLine, ImpendingArrayPosition)
+                NewContentsArray.SetValue(Separator & vbNewLine, ImpendingArrayPosition)
                 ImpendingArrayPosition = ImpendingArrayPosition + 1
 
                 ' Copying resumes at the next profile's first line, so the old lines of this

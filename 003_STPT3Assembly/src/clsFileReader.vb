@@ -364,7 +364,7 @@ Partial Public Class clsFileReader
     Public TLabels() As String
     Public PLabels() As String
 
-    Private Seperator As String
+    Private Separator As String
 
     Private DatabaseRepaired As Boolean
 
@@ -441,7 +441,7 @@ Partial Public Class clsFileReader
     ' Parse All Files
     '----------------------------------
     Private PAllFiles As Boolean
-    Private NumberOfVars As Integer, VariableCurrrentValue As Integer
+    Private NumberOfVars As Integer, VariableCurrentValue As Integer
     Private UV As Boolean
     Private ProfilesInBatch() As String
     Private POB As String
