@@ -22,17 +22,17 @@ Partial Class Form7
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.TextBoxGototLine = New System.Windows.Forms.TextBox
+        Me.TextBoxGotoLine = New System.Windows.Forms.TextBox
         Me.ButtonGoto = New System.Windows.Forms.Button
         Me.ButtonClose = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
-        'TextBoxGototLine
+        'TextBoxGotoLine
         '
-        Me.TextBoxGototLine.Location = New System.Drawing.Point(22, 22)
-        Me.TextBoxGototLine.Name = "TextBoxGototLine"
-        Me.TextBoxGototLine.Size = New System.Drawing.Size(98, 20)
-        Me.TextBoxGototLine.TabIndex = 0
+        Me.TextBoxGotoLine.Location = New System.Drawing.Point(22, 22)
+        Me.TextBoxGotoLine.Name = "TextBoxGotoLine"
+        Me.TextBoxGotoLine.Size = New System.Drawing.Size(98, 20)
+        Me.TextBoxGotoLine.TabIndex = 0
         '
         'ButtonGoto
         '
@@ -59,7 +59,7 @@ Partial Class Form7
         Me.ClientSize = New System.Drawing.Size(212, 93)
         Me.Controls.Add(Me.ButtonClose)
         Me.Controls.Add(Me.ButtonGoto)
-        Me.Controls.Add(Me.TextBoxGototLine)
+        Me.Controls.Add(Me.TextBoxGotoLine)
         Me.Name = "Form7"
         Me.Text = "Goto Line"
         Me.TopMost = True
@@ -67,7 +67,7 @@ Partial Class Form7
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents TextBoxGototLine As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxGotoLine As System.Windows.Forms.TextBox
     Friend WithEvents ButtonGoto As System.Windows.Forms.Button
     Friend WithEvents ButtonClose As System.Windows.Forms.Button
 End Class

@@ -8,10 +8,10 @@ Public Class Form7
         Try
             ' Val gives 0 for non-numeric text, which the > 0 test rejects; out-of-range numbers
             ' still refocus the viewer.
-            If TextBoxGototLine.Text <> "" And Val(TextBoxGototLine.Text) > 0 And _
-                Val(TextBoxGototLine.Text) <= API.LineCount(GotoForm1.RichTextBoxFileViewer) Then
+            If TextBoxGotoLine.Text <> "" And Val(TextBoxGotoLine.Text) > 0 And _
+                Val(TextBoxGotoLine.Text) <= API.LineCount(GotoForm1.RichTextBoxFileViewer) Then
                 ' Go to this line number
-                Dim Start As Long = GotoForm1.RichTextBoxFileViewer.GetFirstCharIndexFromLine(Val(TextBoxGototLine.Text) - 1)
+                Dim Start As Long = GotoForm1.RichTextBoxFileViewer.GetFirstCharIndexFromLine(Val(TextBoxGotoLine.Text) - 1)
                 ' Typed lines start at 1 and indexes at 0, so entering 5 puts the caret at line
                 ' index 4.
                 GotoForm1.RichTextBoxFileViewer.SelectionStart = Start

@@ -95,10 +95,10 @@ Public Class GuiViewerTests
 
         Dim GoTo_ As New Form7
         GoTo_.Show()
-        GoTo_.TextBoxGototLine.Text = "25"
+        GoTo_.TextBoxGotoLine.Text = "25"
         Raise(GoTo_, "ButtonGoto_Click")
         Assert.Equal(24, Viewer.GetLineFromCharIndex(Viewer.SelectionStart))
-        GoTo_.TextBoxGototLine.Text = "31"
+        GoTo_.TextBoxGotoLine.Text = "31"
         Raise(GoTo_, "ButtonGoto_Click")
         Assert.Equal(24, Viewer.GetLineFromCharIndex(Viewer.SelectionStart))
         Finder.Close()
