@@ -352,8 +352,8 @@ Partial Public Class clsFileReader
         'Check if pPostOptions are either copy or move then the redirected folder location must not be ""
         'Throw exception if the redirected folder location is ""
         '-----------------------------------------
-        If (PostOptions = 3 Or
-                 PostOptions = 2) And
+        If (PostOptions = PostParseOptions.Copy Or
+                 PostOptions = PostParseOptions.Move) And
                  pFileDest = "" Then
           ErrNum = 38
           Throw New ErrorChecking.MyException(ErrNum)
@@ -371,15 +371,15 @@ Partial Public Class clsFileReader
           ' sum once all files are done.
           totalPT = totalPT + TotalRunTime
           ' The destination check happens before the loop, so no file is parsed when copy or move
-          ' has no target folder. The post-parse options are 3 copy, 2 move and 4 delete; any
-          ' other value leaves the file in place.
-          If PostOptions = 3 Then 'copy processed file
+          ' has no target folder. Copy, Move and Delete act on the file; any other value leaves it
+          ' in place.
+          If PostOptions = PostParseOptions.Copy Then 'copy processed file
             fi.CopyTo(Path.Combine(pFileDest, fi.Name), FileOverWrite)
-          ElseIf PostOptions = 2 Then 'move processed file
+          ElseIf PostOptions = PostParseOptions.Move Then 'move processed file
             ' MoveTo has no overwrite flag, so an existing file of the same name throws. The loop
             ' then stops, and files already moved stay moved.
             fi.MoveTo(Path.Combine(pFileDest, fi.Name))
-          ElseIf PostOptions = 4 Then 'delete processed file
+          ElseIf PostOptions = PostParseOptions.Delete Then 'delete processed file
             fi.Delete()
           End If
 

@@ -110,7 +110,7 @@ Partial Public Class clsFileReader
                 End If
             End If
 
-            If Mode = 1 Then 'QUALETRO 3.35.0 
+            If Mode = TextModeConst Then 'QUALETRO 3.35.0 
                 If Not ParseToFile Then
                     'Need to be resize
                     ReDim TempColumnArray(UBound(SplitAArray, 1))
@@ -303,7 +303,7 @@ NextRow:
                     Result = Nothing
                 End If
                 TableRank = 2
-            ElseIf Mode = 2 Then 'QUALETRO 3.35.0 
+            ElseIf Mode = TableModeConst Then 'QUALETRO 3.35.0 
                 ReDim TempTable(UBound(TableLineNumberData, 1))
                 TotalRowsInFile = 0
                 CurrRow = 0

@@ -103,7 +103,7 @@ Partial Public Class clsFileReader
             ' KeepConsecutiveDelimiters
             KeepConsecutiveDelimiters = False
 
-            Mode = 1
+            Mode = TextModeConst
 
 
             ' The end flag defaults to its first occurrence, while the start and text flag

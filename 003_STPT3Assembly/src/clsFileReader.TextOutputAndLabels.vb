@@ -222,7 +222,7 @@ Partial Public Class clsFileReader
 
                         If LineText = "TR=2" Then
                             TableRank = 2
-                            Mode = 1
+                            Mode = TextModeConst
                             If TS.AtEndOfStream Then
                                 TS.Close()
                                 ' This trims the buffer to the rows actually read, so the upper
@@ -249,7 +249,7 @@ Partial Public Class clsFileReader
                             RowNumber = RowNumber + 1
                         ElseIf LineText = "TR=3" Then
                             TableRank = 3
-                            Mode = 2
+                            Mode = TableModeConst
                             If TS.AtEndOfStream Then
                                 TS.Close()
                                 ReDim Preserve RegExResult_Final2(x)
