@@ -189,7 +189,7 @@ Partial Public Class Form1
                 ' depend on Mode and MergeTablesInOne.
                 If Not Object.Equals(LN, RichTextBoxLineNumbers) Then
                     If SW = 0 Then
-                        If tmpFileReader.Mode = 1 Or tmpFileReader.MergeTablesInOne Then
+                        If tmpFileReader.Mode = TextModeConst Or tmpFileReader.MergeTablesInOne Then
                             NumbersList(LineCtr - TheFirstVisibleLine) = CStr(LineCtr)
                         Else
                             ' DisplayRN and DisplayPLF are zero-based while LineCtr is one-based,
@@ -197,7 +197,7 @@ Partial Public Class Form1
                             NumbersList(LineCtr - TheFirstVisibleLine) = DisplayRN(LineCtr - 1)
                         End If
                     Else
-                        If tmpFileReader.Mode = 1 Or tmpFileReader.MergeTablesInOne Then
+                        If tmpFileReader.Mode = TextModeConst Or tmpFileReader.MergeTablesInOne Then
                             NumbersList(LineCtr - TheFirstVisibleLine) = CStr(tmpFileReader.ParsedLinesInFile(LineCtr - 1))
                         Else
                             NumbersList(LineCtr - TheFirstVisibleLine) = DisplayPLF(LineCtr - 1)

@@ -406,8 +406,8 @@ Partial Public Class Form1
             ' sides, so Parse always runs.
             If tmpFileReader.Parse And Not tmpFileReader.ParseToFile Then
                 DisplayResults(tmpFileReader.Result, tmpFileReader.TableRank)
-                ' Per-table row numbers are built only in Mode 2 with the tables kept separate.
-                If tmpFileReader.Mode = 2 And Not tmpFileReader.MergeTablesInOne Then CreateDisplayArrays()
+                ' Per-table row numbers are built only in table mode with the tables kept separate.
+                If tmpFileReader.Mode = clsFileReader.ParseMode.Table And Not tmpFileReader.MergeTablesInOne Then CreateDisplayArrays()
                 UpdateLineNumbers(RichTextBoxOutput, RichTextBoxLineNumbersOutput, 0)
                 UpdateLineNumbers(RichTextBoxOutput, RichTextBoxLinesInFile, 1)
             End If

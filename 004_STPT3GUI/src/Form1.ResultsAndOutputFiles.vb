@@ -453,7 +453,7 @@ Partial Public Class Form1
                 ' CreateDisplayArrays before it can be displayed.
                 tmpFileReader.LoadParsedData(OpenFileDialog1.FileName)
 
-                If tmpFileReader.Mode = 2 Then
+                If tmpFileReader.Mode = clsFileReader.ParseMode.Table Then
 
                     CreateDisplayArrays()
 
